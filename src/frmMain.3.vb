@@ -29,6 +29,13 @@ Partial Public Class frmMain
 
     End Sub 'MenuOpen_Click
 
+    Private Sub frmMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+        ' A trace file's path given on the command line is loaded at once.
+        If My.Application.CommandLineArgs.Count > 0 Then
+            LoadTraceFile(My.Application.CommandLineArgs(0))
+        End If
+    End Sub 'frmMain_Load
+
     Private Sub MenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem2.Click
         Application.Exit()
     End Sub 'MenuItem2_Click
@@ -383,8 +390,6 @@ Partial Public Class frmMain
         myTrueLinenum = 0
 
         rtbErrors.Clear()
-
-        PlanTreeView.BeginUpdate()
 
         arrFunctionSearch.Clear()
         arrCallSearch.Clear()

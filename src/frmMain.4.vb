@@ -10,6 +10,7 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub LoadTraceFile(ByVal strFilename As String)
         bLoading = True
+        bCancel = False
         Dim StartTick, EndTick As Long
 
         StartTick = DateTime.Now.Ticks / TimeSpan.TicksPerMillisecond
@@ -144,40 +145,43 @@ Partial Public Class frmMain
         calcTotals()  ' get total values for listviews
 
         ' Every stats list starts sorted descending on column 0, after calcTotals has run.
-        lvwSorterStatsSelect.Order = SortOrder.Descending
-        lvwSorterStatsSelect.SortColumn = 0
-        lvwSorterStatsSelect.SortType = "Dub"
-        ListViewStatsSelect.Sort()
+        ' A cancelled load has cleared the sorters along with the views, so it sorts nothing.
+        If Not bCancel Then
+            lvwSorterStatsSelect.Order = SortOrder.Descending
+            lvwSorterStatsSelect.SortColumn = 0
+            lvwSorterStatsSelect.SortType = "Dub"
+            ListViewStatsSelect.Sort()
 
-        lvwSorterStatsDelete.Order = SortOrder.Descending
-        lvwSorterStatsDelete.SortColumn = 0
-        lvwSorterStatsDelete.SortType = "Dub"
-        ListViewStatsDelete.Sort()
+            lvwSorterStatsDelete.Order = SortOrder.Descending
+            lvwSorterStatsDelete.SortColumn = 0
+            lvwSorterStatsDelete.SortType = "Dub"
+            ListViewStatsDelete.Sort()
 
-        lvwSorterStatsInsert.Order = SortOrder.Descending
-        lvwSorterStatsInsert.SortColumn = 0
-        lvwSorterStatsInsert.SortType = "Dub"
-        ListViewStatsInsert.Sort()
+            lvwSorterStatsInsert.Order = SortOrder.Descending
+            lvwSorterStatsInsert.SortColumn = 0
+            lvwSorterStatsInsert.SortType = "Dub"
+            ListViewStatsInsert.Sort()
 
-        lvwSorterStatsUpdate.Order = SortOrder.Descending
-        lvwSorterStatsUpdate.SortColumn = 0
-        lvwSorterStatsUpdate.SortType = "Dub"
-        ListViewStatsUpdate.Sort()
+            lvwSorterStatsUpdate.Order = SortOrder.Descending
+            lvwSorterStatsUpdate.SortColumn = 0
+            lvwSorterStatsUpdate.SortType = "Dub"
+            ListViewStatsUpdate.Sort()
 
-        lvwSorterStatsEvents.Order = SortOrder.Descending
-        lvwSorterStatsEvents.SortColumn = 0
-        lvwSorterStatsEvents.SortType = "Dub"
-        ListViewStatsEvents.Sort()
+            lvwSorterStatsEvents.Order = SortOrder.Descending
+            lvwSorterStatsEvents.SortColumn = 0
+            lvwSorterStatsEvents.SortType = "Dub"
+            ListViewStatsEvents.Sort()
 
-        lvwSorterStatsExternal.Order = SortOrder.Descending
-        lvwSorterStatsExternal.SortColumn = 0
-        lvwSorterStatsExternal.SortType = "Dub"
-        ListViewStatsExternal.Sort()
+            lvwSorterStatsExternal.Order = SortOrder.Descending
+            lvwSorterStatsExternal.SortColumn = 0
+            lvwSorterStatsExternal.SortType = "Dub"
+            ListViewStatsExternal.Sort()
 
-        lvwSorterStatsOtherCalls.Order = SortOrder.Descending
-        lvwSorterStatsOtherCalls.SortColumn = 0
-        lvwSorterStatsOtherCalls.SortType = "Dub"
-        ListViewStatsOtherCalls.Sort()
+            lvwSorterStatsOtherCalls.Order = SortOrder.Descending
+            lvwSorterStatsOtherCalls.SortColumn = 0
+            lvwSorterStatsOtherCalls.SortType = "Dub"
+            ListViewStatsOtherCalls.Sort()
+        End If
 
         btnCancel.Visible = False
         populatSQLSelectChart()
@@ -270,7 +274,7 @@ Partial Public Class frmMain
                 ' Cancelling calls Clear and leaves the loop at once.
                 If bCancel = True Then
                     Clear()
-                    Exit Sub       ' abort trace file loading process
+                    Exit Do        ' abort trace file loading process
                 End If
                 LineCounter += 1  ' Increment Line Counter
 

@@ -1433,9 +1433,9 @@ Partial Public Class frmMain
             If disposing AndAlso components IsNot Nothing Then
                 components.Dispose()
                 ' The trace file reader lives in a form field, not a local, so it stays open
-                ' across calls while a file is read. This is where it is released, and only when
-                ' components is also set.
-                srReadLine.Dispose()
+                ' across calls while a file is read. This is where it is released, if a file was
+                ' read, and only when components is also set.
+                srReadLine?.Dispose()
             End If
         Finally
             ' Sits in Finally so the base form is always disposed, even if releasing the
