@@ -47,7 +47,7 @@ Public Class Dialog3
         Dim hitLine As String = ListViewDetails.SelectedItems(0).Text
 
         ListViewDetails.Items.Clear()
-        Me.Hide()
+        Me.Close()
         My.Forms.frmMain.jump(CLng(hitLine))
     End Sub
 

@@ -53,8 +53,8 @@ Public Class frmDetails
         variabl = ListViewDetails.SelectedItems(0).Text
         ListViewDetails.Items.Clear()
         txtFind.Text = ""
-        ' Hide leaves the form undisposed so it can be shown again.
-        Me.Hide()
+        ' Closing ends the modal dialog, which stays undisposed as ShowDialog leaves it.
+        Me.Close()
         frmMain.jump(variabl)
     End Sub
 

@@ -4,7 +4,7 @@ Public Class frmDetails2
     ''' Column 0 is Line #, 1 is Duration and 2 is the event, in the order given to
     ''' Columns.AddRange.
     ''' </summary>
-    Private Sub ListViewDetails_ColumnClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ColumnClickEventArgs)
+    Private Sub ListViewDetails_ColumnClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ColumnClickEventArgs) Handles ListViewDetails.ColumnClick
         ' Determine if the clicked column is already the column that is
         ' being sorted.
         If (e.Column = lvwSorterDetails.SortColumn) Then
@@ -26,7 +26,7 @@ Public Class frmDetails2
             ' "9.2".
             lvwSorterDetails.SortType = "Dub"
         Else
-            If lvwSorterDetails.SortColumn = 0 Or lvwSorterDetails.SortColumn = 2 Then
+            If lvwSorterDetails.SortColumn = 0 Then
                 lvwSorterDetails.SortType = "Int"
             Else
                 lvwSorterDetails.SortType = "Str"
@@ -51,8 +51,8 @@ Public Class frmDetails2
         ' Text is the Line # column, and it has to be read before Clear removes the item.
         variabl = ListViewDetails.SelectedItems(0).Text
         ListViewDetails.Items.Clear()
-        ' Hide leaves the form undisposed so it can be shown again.
-        Me.Hide()
+        ' Closing ends the modal dialog, which stays undisposed as ShowDialog leaves it.
+        Me.Close()
         frmMain.jump(variabl)
     End Sub
 

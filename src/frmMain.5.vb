@@ -716,7 +716,7 @@ Partial Public Class frmMain
             i1 = InStr(strSQLStatement, "WHERE")
             If i1 > 0 Then
                 i1 = i1 + 6
-                objWhere = Mid(strSQLStatement, i1, strSQLStatement.Length - i1)
+                objWhere = Mid(strSQLStatement, i1)
             End If
             ListViewSQLFrom.Items(ListViewSQLFrom.Items.Count - 1).SubItems.Add(objFrom)
             ListViewSQLFrom.Items(ListViewSQLFrom.Items.Count - 1).SubItems.Add(objWhere)
@@ -757,7 +757,7 @@ Partial Public Class frmMain
             i1 = InStr(strSQLStatement, "WHERE")
             If i1 > 0 Then
                 i1 = i1 + 6
-                objWhere = Mid(strSQLStatement, i1, strSQLStatement.Length - i1)
+                objWhere = Mid(strSQLStatement, i1)
             End If
             ListViewSQLWhere.Items(ListViewSQLWhere.Items.Count - 1).SubItems.Add(iExec.ToString)
             ListViewSQLWhere.Items(ListViewSQLWhere.Items.Count - 1).SubItems.Add(objFrom)

@@ -477,11 +477,11 @@ Partial Public Class frmMain
                     theDef = CType(PlanTreeView.Nodes(i).Tag, TraceNodeDefn)
                     Dim ArrayRef As Integer = CInt(theDef.firstRow)
                     ' The node text must contain "---", or wArray(1) is out of range. For a text
-                    ' such as "MyFunc --- Dur=(1.234)", wArray(0) is "MyFunc " and the steps below
-                    ' turn wArray(1) into "1.234".
+                    ' such as "MyFunc --- PC    (Dur=1.234)", wArray(0) is "MyFunc " and the steps
+                    ' below turn what follows "Dur=" in wArray(1) into "1.234".
                     Dim wArray = Split(PlanTreeView.Nodes(i).Text, "---")
 
-                    Dim wDur2 As String = wArray(1)
+                    Dim wDur2 As String = Split(wArray(1), "Dur=").Last
                     wDur2 = Replace(wDur2, "Dur=", "")
                     wDur2 = Replace(wDur2, "(", "")
                     wDur2 = Replace(wDur2, ")", "")
