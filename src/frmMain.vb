@@ -231,7 +231,6 @@ Partial Public Class frmMain
         'mnuOpen
         '
         Me.mnuOpen.Index = 0
-        Me.mnuOpen.Shortcut = System.Windows.Forms.Shortcut.CtrlO
         Me.mnuOpen.Text = "&Open..."
         '
         'MenuItem3
@@ -287,7 +286,6 @@ Partial Public Class frmMain
         Me.OpenToolStripButton.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
         Me.OpenToolStripButton.Name = "OpenToolStripButton"
         Me.OpenToolStripButton.Text = "&Open"
-        Me.OpenToolStripButton.ToolTipText = "Open a trace file"
         '
         'ToolStripSeparator2
         '
@@ -340,10 +338,6 @@ Partial Public Class frmMain
         Me.StatusBar1.Name = "StatusBar1"
         Me.StatusBar1.Size = New System.Drawing.Size(1016, 22)
         Me.StatusBar1.TabIndex = 2
-        '
-        'OpenFileDialog1
-        '
-        Me.OpenFileDialog1.Title = "Open Trace File"
         '
         'ContextMenuStrip1
         '
