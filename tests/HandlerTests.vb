@@ -55,7 +55,7 @@ Public Class HandlerTests
                 WhenShown("frmDetails",
                     Sub(box)
                         Dim list As ListView = DirectCast(box, frmDetails).ListViewDetails
-                        rows = list.Items.Cast(Of ListViewItem)().Select(Function(i) String.Join("|", i.Text, i.SubItems(1).Text, i.SubItems(2).Text)).ToArray()
+                        rows = RowTexts(list)
                         DoubleClickRow(list, 1)
                     End Sub)
                 DoubleClickRow(form.ListViewStatsSelect, 0)
@@ -74,7 +74,7 @@ Public Class HandlerTests
                 WhenShown("frmDetails2",
                     Sub(box)
                         Dim list As ListView = DirectCast(box, frmDetails2).ListViewDetails
-                        rows = list.Items.Cast(Of ListViewItem)().Select(Function(i) String.Join("|", i.Text, i.SubItems(1).Text, i.SubItems(2).Text)).ToArray()
+                        rows = RowTexts(list)
                         Invoke(list, "OnColumnClick", New ColumnClickEventArgs(2))
                         Invoke(list, "OnColumnClick", New ColumnClickEventArgs(1))
                         sortedByDuration = Column(list, 0)
@@ -113,7 +113,7 @@ Public Class HandlerTests
                 WhenShown("Dialog3",
                     Sub(box)
                         Dim list As ListView = DirectCast(box, Dialog3).ListViewDetails
-                        rows = list.Items.Cast(Of ListViewItem)().Select(Function(i) String.Join("|", i.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Select(Function(s) s.Text))).ToArray()
+                        rows = RowTexts(list)
                         DoubleClickRow(list, 1)
                     End Sub)
                 DoubleClickRow(form.ListViewStatsExternal, 0)

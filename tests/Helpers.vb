@@ -66,6 +66,11 @@ Friend Module Helpers
         Next
     End Sub
 
+    ''' <summary>Each row's cells joined by "|".</summary>
+    Friend Function RowTexts(list As ListView) As String()
+        Return list.Items.Cast(Of ListViewItem)().Select(Function(i) String.Join("|", i.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Select(Function(s) s.Text))).ToArray()
+    End Function
+
     ''' <summary>The text of one column, row by row.</summary>
     Friend Function Column(list As ListView, index As Integer) As String()
         Return list.Items.Cast(Of ListViewItem)().Select(Function(i) i.SubItems(index).Text).ToArray()

@@ -14,7 +14,7 @@ Public Class LoadTests
                     form.TabStats.SelectedTab = page
                     Application.DoEvents()
                     For Each list As ListView In page.Controls.OfType(Of ListView)()
-                        rows(page.Text) = list.Items.Cast(Of ListViewItem)().Select(Function(i) String.Join("|", i.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Select(Function(s) s.Text))).ToArray()
+                        rows(page.Text) = RowTexts(list)
                     Next
                 Next
             End Sub, Sample)
@@ -102,7 +102,7 @@ Public Class LoadTests
                 Assert.Contains("UPDATE PS_JOB SET ACTION = 'HIR' WHERE EMPLID = 'KU0001' AND EFFSEQ = 0", Column(all, 4))
 
                 Assert.Equal({"0.800|1|PS_NAMES|EMPLID = 'KU0001' ORDER BY NAME|" & first.SubItems(4).Text, "0.250|1|PS_NAMES|EMPLID = 'KU0002' ORDER BY NAME|" & first.SubItems(4).Text.Replace("KU0001", "KU0002")},
-                             form.ListViewSQLWhere.Items.Cast(Of ListViewItem)().Select(Function(i) String.Join("|", Row(form.ListViewSQLWhere, i.Index))).OrderBy(Function(r) r).Reverse().ToArray())
+                             RowTexts(form.ListViewSQLWhere).OrderBy(Function(r) r).Reverse().ToArray())
                 Assert.Equal({"1.050", "2", "PS_NAMES", "EMPLID = 'KU0001' ORDER BY NAME", first.SubItems(4).Text, first.SubItems(3).Text}, Row(form.ListViewSQLFrom, 0))
 
                 form.TabMain.SelectedIndex = 2
