@@ -263,6 +263,7 @@ Partial Public Class frmMain
             srReadLine.BaseStream.Seek(0, SeekOrigin.Begin)
         Catch ex As Exception
             Winmessage("File " & strFilename & " could not be opened.")
+            Exit Sub
         End Try
 
         Dim strFunctionPlace, BlankLine As String
@@ -304,7 +305,7 @@ Partial Public Class frmMain
                     strFunctionPlace &= myTrueLinenum & " " & strCurrLine & vbCrLf
                 End If
                 'Catch Functions started much later in trace files so need to narrow down the search
-                If GetFunctions() = False AndAlso GetOtherFunctionCalls() = False And GetSQL() = False Then
+                If GetFunctions() = False AndAlso GetOtherFunctionCalls() = False AndAlso GetSQL() = False Then
                 End If
 
             Loop
@@ -413,6 +414,7 @@ Partial Public Class frmMain
             If srReadLine.Peek > -1 Then
                 LineCounter += 1  ' Increment Line Counter
                 PCtemp = ReadLine()
+                strCurrLine = PCtemp
 
                 '  Get the Function Type and name
                 begPos = strCurrLine.IndexOf(": method")

@@ -49,11 +49,6 @@ Partial Public Class frmMain
         End If
         iFirstRow = lCurrLineNumber
         iLineLenght = strCurrLine.Length
-        ' Skipping 9 characters drops "COM STMT=" so the stored text starts at the statement
-        ' itself. Adding 15 moves past "COM STMT=SELECT". GetNextAtom reads strCurrLine, and
-        ' ToUpper keeps the positions the same.
-        Dim strSelect As String = strUpperLine.Substring(iStartPos + 9, strUpperLine.Length - iStartPos - 9)
-        iStartPos += 15
         'Search the FROM clause
         While strUpperLine.IndexOf(" FROM ") = -1
 
@@ -66,6 +61,12 @@ Partial Public Class frmMain
                 Return False
             End If
         End While
+        ' Taken once the lines up to FROM are joined, so a statement over several lines is whole.
+        ' Skipping 9 characters drops "COM STMT=" so the stored text starts at the statement
+        ' itself. Adding 15 moves past "COM STMT=SELECT". GetNextAtom reads strCurrLine, and
+        ' ToUpper keeps the positions the same.
+        Dim strSelect As String = strUpperLine.Substring(iStartPos + 9, strUpperLine.Length - iStartPos - 9)
+        iStartPos += 15
 
         'From Clause Found
         strToken = GetNextAtom(iStartPos, iStartPos)
@@ -76,7 +77,7 @@ Partial Public Class frmMain
         'Move to beginning
         trFrom = GetNextAtom(iStartPos, iStartPos).ToUpper
         'check for PS table
-        If trFrom.Substring(0, 3) = "PS_" Or trFrom.Substring(0, 2) = "PS" Then bWhereClause = True
+        If trFrom.StartsWith("PS_") Or trFrom.StartsWith("PS") Then bWhereClause = True
         'Search PS Tables
         While True
             strToken = GetNextAtom(iStartPos, iStartPos).ToUpper
@@ -108,7 +109,7 @@ Partial Public Class frmMain
             strCurrLine = strReadLine1
             iStartPos = strReadLine1.IndexOf(" Dur=")
             If iStartPos > 0 Then fDurationFirstPart += GetDuration(iStartPos, iStartPos)
-            If strReadLine1.Substring(strReadLine1.Length - 3, 3) = "EXE" OrElse strReadLine1.Substring(strReadLine1.Length - 10, 10) = "Disconnect" Then
+            If strReadLine1.EndsWith("EXE") OrElse strReadLine1.EndsWith("Disconnect") Then
                 Exit While
             End If
             'Adding code for binds
@@ -246,7 +247,7 @@ Partial Public Class frmMain
                 strWhere = Mid(strSelect, ip, lp - ip)
                 strWhere = Replace(strWhere, " WHERE ", " ")
             Else
-                strWhere = Mid(strSelect, ip, Len(strSelect) - ip)
+                strWhere = Mid(strSelect, ip)
                 strWhere = Replace(strWhere, " WHERE ", " ")
             End If
         End If
@@ -353,7 +354,7 @@ Partial Public Class frmMain
             If iStartPos > -1 Then
                 fDuration += GetDuration(iStartPos, iStartPos)
             End If
-            If strReadLine.Substring(strReadLine.Length - 3, 3) = "EXE" OrElse strReadLine.Substring(strReadLine.Length - 10, 10) = "Disconnect" Then
+            If strReadLine.EndsWith("EXE") OrElse strReadLine.EndsWith("Disconnect") Then
                 strSQLStatement = ReplaceBind(strSQLStatement, arrBind, iNbrOfBinds)
                 iCount = objArr1.IndexOf(strTMPFrom)
                 If iCount = -1 Then
@@ -709,7 +710,7 @@ Partial Public Class frmMain
                 i1 = i1 + 5
                 i2 = InStr(i1, strSQLStatement, " ")
                 If i2 = 0 Then
-                    i2 = strSQLStatement.Length
+                    i2 = strSQLStatement.Length + 1
                 End If
                 objFrom = Mid(strSQLStatement, i1, i2 - i1)
             End If
@@ -750,7 +751,7 @@ Partial Public Class frmMain
                 i1 = i1 + 5
                 i2 = InStr(i1, strSQLStatement, " ")
                 If i2 = 0 Then
-                    i2 = strSQLStatement.Length
+                    i2 = strSQLStatement.Length + 1
                 End If
                 objFrom = Mid(strSQLStatement, i1, i2 - i1)
             End If

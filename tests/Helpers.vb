@@ -10,10 +10,14 @@ Friend Module Helpers
     Friend ReadOnly Sample As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "data", "sample.tracesql")
 
     Private failure As ExceptionDispatchInfo
+    Private ReadOnly waiting As New List(Of Timer)
 
     ''' <summary>Starts the program as its Main does, with these command-line arguments.</summary>
     Friend Sub RunProgram(ParamArray args As String())
         Trace_Magic.My.MyProject.Application.Run(args)
+        ' A window that never showed is waited for no longer.
+        waiting.ForEach(Sub(t) t.Dispose())
+        waiting.Clear()
         Rethrow()
     End Sub
 
@@ -83,6 +87,7 @@ Friend Module Helpers
     ''' </summary>
     Friend Sub WhenShown(typeName As String, act As Action(Of Form))
         Dim timer As New Timer With {.Interval = 50}
+        waiting.Add(timer)
         AddHandler timer.Tick,
             Sub()
                 Dim shown As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name = typeName AndAlso f.Visible)

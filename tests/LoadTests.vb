@@ -53,7 +53,7 @@ Public Class LoadTests
 
     <Fact>
     Public Sub LineThatCannotBeParsedIsReportedWithAMessage()
-        Dim bad As String = TraceOf("header", "x COM Stmt=SELECT A FROM PS_X WHERE B = :1", "short", "x Caught Exception: later")
+        Dim bad As String = TraceOf("header", "x COM Stmt=SELECT A FROM PS_X WHERE B = :1", "x RC=0 Dur=abc", "x Caught Exception: later")
         Dim errors As String = Nothing, message As String = Nothing
         WithProgram(
             Sub(form)
@@ -61,9 +61,26 @@ Public Class LoadTests
                 Load(form, bad)
                 errors = form.rtbErrors.Text
             End Sub)
-        Assert.StartsWith("Failed to process line# 3: short", errors)
+        Assert.StartsWith("Failed to process line# 3: x RC=0 Dur=abc", errors)
         Assert.DoesNotContain("later", errors)
         Assert.Contains("Line # 3", message)
+    End Sub
+
+    <Fact>
+    Public Sub BeginNamesStatementsOverTwoLinesAndShortLinesAfterAStatementAreRead()
+        Dim trace As String = TraceOf("header", "x >>>>> Begin JOB.EMPLID", "x 1: function GetName",
+                                      "x COM Stmt=SELECT NAME", "  FROM PS_NAMES WHERE EMPLID = :1", "x Bind-1 type=2 length=6 value=KU0001", "", "x RC=0 Dur=0.500000 EXE",
+                                      "x COM Stmt=DELETE FROM PS_X WHERE A = 1", "", "x RC=0 Dur=0.200000 EXE")
+        Dim message As String = Nothing
+        WhenShown("MessageBoxForm", Sub(box) message = MessageText(box))
+        WithProgram(
+            Sub(form)
+                Assert.Equal("", form.rtbErrors.Text)
+                Assert.Equal({"0.000|1|function: GetName"}, RowTexts(form.ListViewStatsEvents))
+                Assert.Equal({"SELECT NAME  FROM PS_NAMES WHERE EMPLID = 'KU0001'", "DELETE FROM PS_X WHERE A = 1"}, Column(form.ListViewSQLAll, 4))
+                Assert.Equal({"0.200|1|PS_X"}, RowTexts(form.ListViewStatsDelete))
+            End Sub, trace)
+        Assert.Null(message)
     End Sub
 
     <Fact>
