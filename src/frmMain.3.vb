@@ -455,6 +455,7 @@ Partial Public Class frmMain
         ListViewSQLWhere.Items.Clear()
         ListViewStatsDelete.Items.Clear()
         ListViewStatsEvents.Items.Clear()
+        ListViewStatsExternal.Items.Clear()
         ListViewStatsInsert.Items.Clear()
         ListViewStatsOtherCalls.Items.Clear()
         ListViewStatsSelect.Items.Clear()

@@ -16,6 +16,7 @@ Partial Public Class frmMain
         StartTick = DateTime.Now.Ticks / TimeSpan.TicksPerMillisecond
         If strFilename <> "" AndAlso Not System.IO.File.Exists(strFilename) Then
             Winmessage("Invalid file " & strFilename)
+            bLoading = False
             Exit Sub
         End If
 

@@ -481,8 +481,8 @@ Partial Public Class frmMain
             nodeTraceDetail = CType(PlanTreeView.SelectedNode.Tag, TraceNodeDefn)
             TraceDetailBox.Select()
             ' Highlights the detail text from the node's first character up to the next tab
-            ' character.
-            lngPos = InStr(nodeTraceDetail.firstCharPos, TraceDetailBox.Text, vbTab, CompareMethod.Text)
+            ' character. InStr counts from 1, firstCharPos from 0.
+            lngPos = InStr(nodeTraceDetail.firstCharPos + 1, TraceDetailBox.Text, vbTab, CompareMethod.Text)
             TraceDetailBox.Select(nodeTraceDetail.firstCharPos, (lngPos - nodeTraceDetail.firstCharPos))
             PlanTreeView.Focus()
             Me.Cursor = Cursors.Default

@@ -294,6 +294,9 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub ListViewStatsSelect_ColumnClick(sender As Object, e As ColumnClickEventArgs) Handles ListViewStatsSelect.ColumnClick
+        ' Before a trace is loaded, or after its load was cancelled, there is no sorter and
+        ' nothing to sort.
+        If lvwSorterStatsSelect Is Nothing Then Exit Sub
         ' Determine if clicked column is already the column that is being sorted.
         If (e.Column = lvwSorterStatsSelect.SortColumn) Then
             ' Reverse the current sort direction for this column.
@@ -323,6 +326,7 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub ListViewStatsDelete_ColumnClick(sender As Object, e As ColumnClickEventArgs) Handles ListViewStatsDelete.ColumnClick
+        If lvwSorterStatsDelete Is Nothing Then Exit Sub
         ' Determine if clicked column is already the column that is being sorted.
         If (e.Column = lvwSorterStatsDelete.SortColumn) Then
             ' Reverse the current sort direction for this column.
@@ -352,6 +356,7 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub ListViewStatsInsert_ColumnClick(sender As Object, e As ColumnClickEventArgs) Handles ListViewStatsInsert.ColumnClick
+        If lvwSorterStatsInsert Is Nothing Then Exit Sub
         ' Determine if clicked column is already the column that is being sorted.
         If (e.Column = lvwSorterStatsInsert.SortColumn) Then
             ' Reverse the current sort direction for this column.
@@ -380,6 +385,7 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub ListViewStatsUpdate_ColumnClick(sender As Object, e As ColumnClickEventArgs) Handles ListViewStatsUpdate.ColumnClick
+        If lvwSorterStatsUpdate Is Nothing Then Exit Sub
         ' Determine if clicked column is already the column that is being sorted.
         If (e.Column = lvwSorterStatsUpdate.SortColumn) Then
             ' Reverse the current sort direction for this column.
@@ -409,6 +415,7 @@ Partial Public Class frmMain
 
 
     Private Sub ListViewStatsEvents_ColumnClick(sender As Object, e As ColumnClickEventArgs) Handles ListViewStatsEvents.ColumnClick
+        If lvwSorterStatsEvents Is Nothing Then Exit Sub
         ' Determine if clicked column is already the column that is being sorted.
         If (e.Column = lvwSorterStatsEvents.SortColumn) Then
             ' Reverse the current sort direction for this column.
@@ -437,6 +444,7 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub ListViewStatsExternal_ColumnClick(sender As Object, e As ColumnClickEventArgs) Handles ListViewStatsExternal.ColumnClick
+        If lvwSorterStatsExternal Is Nothing Then Exit Sub
         ' Determine if clicked column is already the column that is being sorted.
         If (e.Column = lvwSorterStatsExternal.SortColumn) Then
             ' Reverse the current sort direction for this column.
@@ -465,6 +473,7 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub ListViewStatsOtherCalls_ColumnClick(sender As Object, e As ColumnClickEventArgs) Handles ListViewStatsOtherCalls.ColumnClick
+        If lvwSorterStatsOtherCalls Is Nothing Then Exit Sub
         ' Determine if clicked column is already the column that is being sorted.
         If (e.Column = lvwSorterStatsOtherCalls.SortColumn) Then
             ' Reverse the current sort direction for this column.
@@ -493,6 +502,7 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub ListViewSQLFrom_ColumnClick1(sender As Object, e As ColumnClickEventArgs) Handles ListViewSQLFrom.ColumnClick
+        If lvwSorterSQLFrom Is Nothing Then Exit Sub
         ' Determine if clicked column is already the column that is being sorted.
         If (e.Column = lvwSorterSQLFrom.SortColumn) Then
             ' Reverse the current sort direction for this column.
@@ -526,6 +536,7 @@ Partial Public Class frmMain
 
     End Sub
     Private Sub ListViewSQLAll_ColumnClick1(sender As Object, e As ColumnClickEventArgs) Handles ListViewSQLAll.ColumnClick
+        If lvwSorterSQLAll Is Nothing Then Exit Sub
         ' Determine if clicked column is already the column that is being sorted.
         If (e.Column = lvwSorterSQLAll.SortColumn) Then
             ' Reverse the current sort direction for this column.
@@ -560,6 +571,7 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub ListViewSQLWhere_ColumnClick1(sender As Object, e As ColumnClickEventArgs) Handles ListViewSQLWhere.ColumnClick
+        If lvwSorterSQLWhere Is Nothing Then Exit Sub
         ' Determine if clicked column is already the column that is being sorted.
         If (e.Column = lvwSorterSQLWhere.SortColumn) Then
             ' Reverse the current sort direction for this column.

@@ -23,6 +23,7 @@ Public Class HandlerTests
     <Fact>
     Public Sub HeaderClickSortsNumbersAsNumbersAndASecondClickReverses()
         Dim ascending As String() = Nothing, descending As String() = Nothing
+        WithProgram(Sub(form) Invoke(form.ListViewStatsSelect, "OnColumnClick", New ColumnClickEventArgs(0)))
         WithProgram(
             Sub(form)
                 Show(form, 2, 0)
@@ -157,21 +158,23 @@ Public Class HandlerTests
 
     <Fact>
     Public Sub CancelStopsTheLoadAndClearsTheViewsAndTheNextLoadWorks()
-        Dim afterCancel, afterReload As Integer
+        Dim afterCancel As New List(Of Integer), afterReload As Integer
         Dim treeShown As Boolean
         WithProgram(
             Sub(form)
-                Dim cancel As EventHandler = Sub() If form.labProgress.Text = "Processing File:" Then form.btnCancel.PerformClick()
-                AddHandler form.labProgress.TextChanged, cancel
-                Load(form, Sample)
-                RemoveHandler form.labProgress.TextChanged, cancel
-                afterCancel = form.PlanTreeView.Nodes.Count + form.ListViewSQLAll.Items.Count + form.ListViewStatsSelect.Items.Count + form.rtbErrors.TextLength
+                For Each stage As String In {"Processing File:", "Writing Out Functions:"}
+                    Dim cancel As EventHandler = Sub() If form.labProgress.Text = stage Then form.btnCancel.PerformClick()
+                    AddHandler form.labProgress.TextChanged, cancel
+                    Load(form, Sample)
+                    RemoveHandler form.labProgress.TextChanged, cancel
+                    afterCancel.Add(form.PlanTreeView.Nodes.Count + form.ListViewSQLAll.Items.Count + form.ListViewStatsSelect.Items.Count + form.ListViewStatsExternal.Items.Count + form.rtbErrors.TextLength)
+                Next
                 Load(form, Sample)
                 afterReload = form.ListViewSQLAll.Items.Count
                 Show(form, 1)
                 treeShown = form.PlanTreeView.Nodes(0).IsVisible
             End Sub)
-        Assert.Equal(0, afterCancel)
+        Assert.Equal({0, 0}, afterCancel)
         Assert.Equal(5, afterReload)
         Assert.True(treeShown)
     End Sub
