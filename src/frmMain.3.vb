@@ -338,8 +338,6 @@ Partial Public Class frmMain
                         arrExportColumnWidths(iColumnCount) = iTemp
                     End If
                 Next
-                'add a newline to our buffer columns
-                arrExportColumnWidths.Add(vbNewLine)
             Next
             'Tricky part is copying to our buffer while padding everything to fill the gap.
 
@@ -351,6 +349,7 @@ Partial Public Class frmMain
                     strNextItem = lvw.Columns(iColumnCount).Text
                     strText = strText & strNextItem.PadRight(CType(arrExportColumnWidths(iColumnCount), Integer)) & "    "
                 Next
+                strText = strText & vbNewLine
 
             End If
 
@@ -370,6 +369,8 @@ Partial Public Class frmMain
                         strText = strText & (strNextItem.PadRight(CType(arrExportColumnWidths(iColumnCount), Integer))) & "    "
                     Next
                 End If
+                'add a newline to our buffer
+                strText = strText & vbNewLine
             Next
             Clipboard.SetDataObject(strText)
         End If

@@ -271,7 +271,7 @@ Partial Public Class frmMain
     Private Sub CopyToolStripMenuItem1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CopyToolStripMenuItem1.Click
         ' Switches on the name of the rich text box last clicked, as set by the MouseDown handlers
         ' below. The Case labels must match those strings, including "TraceDetail" for
-        ' TraceDetailBox. Before any click, nothing is copied.
+        ' TraceDetailBox. Before any click, or with no text to copy, nothing is copied.
         Select Case txtBoxSelected
 
 
@@ -279,18 +279,18 @@ Partial Public Class frmMain
                 ' The three SQL boxes copy their whole text; the trace box copies only its current
                 ' selection.
                 SQLDetails_From.SelectAll()
-                Clipboard.SetText(SQLDetails_From.SelectedText.ToString)
+                If SQLDetails_From.SelectedText <> "" Then Clipboard.SetText(SQLDetails_From.SelectedText.ToString)
 
             Case "SQLDetails_Where"
                 SQLDetails_Where.SelectAll()
-                Clipboard.SetText(SQLDetails_Where.SelectedText.ToString)
+                If SQLDetails_Where.SelectedText <> "" Then Clipboard.SetText(SQLDetails_Where.SelectedText.ToString)
 
             Case "SQLDetails_All"
                 SQLDetails_All.SelectAll()
-                Clipboard.SetText(SQLDetails_All.SelectedText.ToString)
+                If SQLDetails_All.SelectedText <> "" Then Clipboard.SetText(SQLDetails_All.SelectedText.ToString)
 
             Case "TraceDetail"
-                Clipboard.SetText(TraceDetailBox.SelectedText.ToString)
+                If TraceDetailBox.SelectedText <> "" Then Clipboard.SetText(TraceDetailBox.SelectedText.ToString)
 
             Case Else
 
@@ -302,7 +302,7 @@ Partial Public Class frmMain
             ' Modifiers must equal Control exactly, so Ctrl+Shift+C or Ctrl+Alt+C does not copy
             ' here.
             If e.Modifiers = Keys.Control Then
-                System.Windows.Forms.Clipboard.SetText(SQLDetails_All.SelectedText)
+                If SQLDetails_All.SelectedText <> "" Then System.Windows.Forms.Clipboard.SetText(SQLDetails_All.SelectedText)
             End If
         End If
     End Sub
@@ -314,7 +314,7 @@ Partial Public Class frmMain
     Private Sub SQLDetails_Where_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles SQLDetails_Where.KeyDown
         If e.KeyCode = Keys.C Then
             If e.Modifiers = Keys.Control Then
-                System.Windows.Forms.Clipboard.SetText(SQLDetails_Where.SelectedText)
+                If SQLDetails_Where.SelectedText <> "" Then System.Windows.Forms.Clipboard.SetText(SQLDetails_Where.SelectedText)
             End If
         End If
     End Sub
@@ -326,7 +326,7 @@ Partial Public Class frmMain
     Private Sub SQLDetails_From_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles SQLDetails_From.KeyDown
         If e.KeyCode = Keys.C Then
             If e.Modifiers = Keys.Control Then
-                System.Windows.Forms.Clipboard.SetText(SQLDetails_From.SelectedText)
+                If SQLDetails_From.SelectedText <> "" Then System.Windows.Forms.Clipboard.SetText(SQLDetails_From.SelectedText)
             End If
         End If
     End Sub
@@ -338,7 +338,7 @@ Partial Public Class frmMain
     Private Sub TraceDetailBox_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TraceDetailBox.KeyDown
         If e.KeyCode = Keys.C Then
             If e.Modifiers = Keys.Control Then
-                System.Windows.Forms.Clipboard.SetText(TraceDetailBox.SelectedText)
+                If TraceDetailBox.SelectedText <> "" Then System.Windows.Forms.Clipboard.SetText(TraceDetailBox.SelectedText)
             End If
         End If
     End Sub

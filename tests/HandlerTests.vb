@@ -147,6 +147,12 @@ Public Class HandlerTests
                 form.TraceDetailBox.Select(0, 10)
                 Invoke(form.TraceDetailBox, "OnKeyDown", New KeyEventArgs(Keys.Control Or Keys.C))
                 fromTrace = Clipboard.GetText()
+
+                form.TraceDetailBox.Select(0, 0)
+                Invoke(form.TraceDetailBox, "OnKeyDown", New KeyEventArgs(Keys.Control Or Keys.C))
+                Invoke(form.SQLDetails_Where, "OnMouseDown", New MouseEventArgs(MouseButtons.Right, 1, 1, 1, 0))
+                form.CopyToolStripMenuItem1.PerformClick()
+                Assert.Equal(fromTrace, Clipboard.GetText())
             End Sub, Sample)
         Dim expected As String = "Duration" & vbTab & "Calls" & vbTab & "Fetches" & vbTab & "Exec Time" & vbTab & "Fetch Time" & vbTab & "FROM Clause" & vbTab & Environment.NewLine &
                                  "1.050" & vbTab & "2" & vbTab & "3" & vbTab & "0.600" & vbTab & "0.450" & vbTab & "PS_NAMES" & Environment.NewLine
