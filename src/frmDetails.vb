@@ -47,15 +47,15 @@ Public Class frmDetails
     End Sub
 
     Private Sub ListViewDetails_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListViewDetails.DoubleClick
-        Dim variabl As String
+        Dim hitLine As String
         ' The first column holds the line number, and it has to be read before Clear removes the
         ' item.
-        variabl = ListViewDetails.SelectedItems(0).Text
+        hitLine = ListViewDetails.SelectedItems(0).Text
         ListViewDetails.Items.Clear()
         txtFind.Text = ""
         ' Closing ends the modal dialog, which stays undisposed as ShowDialog leaves it.
         Me.Close()
-        frmMain.jump(variabl)
+        frmMain.jump(hitLine)
     End Sub
 
 

@@ -38,7 +38,7 @@ Public Class frmDetails2
 
     End Sub
 
-    Private Sub frmDetails_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub frmDetails2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         ' Create an instance of a ColumnHeader sorter and assign it 
         ' to the ListView control.
         lvwSorterDetails = New ListViewColumnSorter
@@ -46,14 +46,14 @@ Public Class frmDetails2
         Me.ListViewDetails.ListViewItemSorter = lvwSorterDetails
     End Sub
 
-    Private Sub ListViewDetails_DoubleClick1(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListViewDetails.DoubleClick
-        Dim variabl As String
+    Private Sub ListViewDetails_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListViewDetails.DoubleClick
+        Dim hitLine As String
         ' Text is the Line # column, and it has to be read before Clear removes the item.
-        variabl = ListViewDetails.SelectedItems(0).Text
+        hitLine = ListViewDetails.SelectedItems(0).Text
         ListViewDetails.Items.Clear()
         ' Closing ends the modal dialog, which stays undisposed as ShowDialog leaves it.
         Me.Close()
-        frmMain.jump(variabl)
+        frmMain.jump(hitLine)
     End Sub
 
 

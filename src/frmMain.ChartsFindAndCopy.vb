@@ -53,7 +53,7 @@ Partial Public Class frmMain
     ''' Plots the first 15 rows of the Select list as one series on Chart2. An empty list adds no
     ''' points.
     ''' </summary>
-    Private Sub populatSQLSelectChart()
+    Private Sub populateSQLSelectChart()
         Dim arr(14) As Double
         Me.Chart2.ChartAreas("ChartArea1").AxisY.Title = "Seconds"
         If Me.ListViewStatsSelect.Items.Count > 0 Then
@@ -552,10 +552,10 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Sub FinalRecursionCollectList(ByVal PepopleCode As String, ByVal PCFunction As String)
+    Private Sub FinalRecursionCollectList(ByVal PeopleCode As String, ByVal PCFunction As String)
         ' Find the real PeopleCode
         For Each Node As TreeNode In PlanTreeView.Nodes
-            PrintRecursiveCollectList(Node, PepopleCode, PCFunction)
+            PrintRecursiveCollectList(Node, PeopleCode, PCFunction)
         Next
     End Sub
 

@@ -48,7 +48,7 @@ Partial Public Class frmMain
             End If
         End If
         iFirstRow = lCurrLineNumber
-        iLineLenght = strCurrLine.Length
+        iLineLength = strCurrLine.Length
         'Search the FROM clause
         While strUpperLine.IndexOf(" FROM ") = -1
 
@@ -272,7 +272,7 @@ Partial Public Class frmMain
         End If
         Return True
     End Function
-    Private Function GetOTherSQL() As Boolean
+    Private Function GetOtherSQL() As Boolean
         ' One slot per bind line of a single statement, so at most 90000 binds fit.
         Dim arrBind((90000 - 1))() As String
         Dim sqlStmt As SQLDefn
@@ -330,7 +330,7 @@ Partial Public Class frmMain
         Dim strSQLStatement As String = strUpperLine.Substring(iStartPos + 9, strUpperLine.Length - iStartPos - 9)
         iStartPos += 15
         iFirstPos = lCurrLineNumber
-        iLineLenght = strCurrLine.Length
+        iLineLength = strCurrLine.Length
 
         ' INSERT INTO and DELETE FROM have one keyword before the table name, and UPDATE has none.
         If Not strDecType = "update" Then GetNextAtom(iStartPos, iStartPos).ToUpper()

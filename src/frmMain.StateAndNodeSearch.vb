@@ -56,7 +56,7 @@ Partial Public Class frmMain
         InitializeComponent()
     End Sub
 
-    Private Sub PrintRecursiveCollectList(ByVal n As TreeNode, ByVal PepopleCode As String, ByVal PCFunction As String)
+    Private Sub PrintRecursiveCollectList(ByVal n As TreeNode, ByVal PeopleCode As String, ByVal PCFunction As String)
         Dim tn As TreeNode
         ' This local shadows the field of the same name, so the field is not changed.
         Dim myTrueLinenum As Integer
@@ -65,7 +65,7 @@ Partial Public Class frmMain
         Dim myDur As String
 
 
-        If (InStr(n.Text, PepopleCode) <> 0 AndAlso InStr(n.Text, PCFunction) <> 0) Then
+        If (InStr(n.Text, PeopleCode) <> 0 AndAlso InStr(n.Text, PCFunction) <> 0) Then
             Dim thisInTag As TraceNodeDefn = New TraceNodeDefn
             thisInTag = CType(n.Tag, TraceNodeDefn)
 
@@ -81,12 +81,12 @@ Partial Public Class frmMain
             ' Each match is appended as line|code|function|duration followed by "||" as the record
             ' separator. sRETURN is never cleared here, so callers must reset it between
             ' collections.
-            sRETURN = sRETURN + myTrueLinenumx + "|" + PepopleCode + "|" + PCFunction + "|" + myDur + "||"
+            sRETURN = sRETURN + myTrueLinenumx + "|" + PeopleCode + "|" + PCFunction + "|" + myDur + "||"
 
         End If
 
         For Each tn In n.Nodes
-            Me.PrintRecursiveCollectList(tn, PepopleCode, PCFunction)
+            Me.PrintRecursiveCollectList(tn, PeopleCode, PCFunction)
         Next
     End Sub
 

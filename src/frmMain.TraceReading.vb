@@ -185,7 +185,7 @@ Partial Public Class frmMain
         End If
 
         btnCancel.Visible = False
-        populatSQLSelectChart()
+        populateSQLSelectChart()
         populateOtherSQLChart()
         PopulateEventChart()
 
@@ -355,7 +355,7 @@ Partial Public Class frmMain
             GetNextAtom(begPos, begPos)  ' move to Function Name
             string1 = GetNextAtom(begPos, begPos)  ' get Function Name
             string2 = GetNextAtom(begPos, begPos)  ' get PC name
-            iLineLenght = strCurrLine.Length
+            iLineLength = strCurrLine.Length
             ' A function name of "." means the start line carries none, so the node shows only
             ' string2, with 7 instead of 3.
             If string1 <> "." Then
@@ -547,7 +547,7 @@ Partial Public Class frmMain
         ' arrCallSearch and arrCall are parallel in the same way, but the key has no Int/Ext
         ' prefix, e.g. "get~p".
         FuncIdx = arrCallSearch.IndexOf(tagName)
-        iLineLenght = strCurrLine.Length
+        iLineLength = strCurrLine.Length
         If FuncIdx = -1 Then
             arrCallSearch.Add(tagName)
             CurrFunction = New FunctionDefn
@@ -571,7 +571,7 @@ Partial Public Class frmMain
     End Function
     Private Function GetSQL() As Boolean
         '=== Obtain the name of the function, method, getter or setter
-        If GetSelect() = False AndAlso GetOTherSQL() = False Then
+        If GetSelect() = False AndAlso GetOtherSQL() = False Then
             Return False
         End If
         Return True

@@ -125,19 +125,19 @@ Partial Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' With numStratPos 0, the " Dur=" tag is searched for in strCurrLine. Otherwise numStratPos is
+    ''' With numStartPos 0, the " Dur=" tag is searched for in strCurrLine. Otherwise numStartPos is
     ''' taken as the position of that tag. When the tag is not found, returns 0 and leaves
     ''' numLastPos at 0.
     ''' </summary>
-    Private Function GetDuration(numStratPos As Integer, ByRef numLastPos As Integer) As Single
+    Private Function GetDuration(numStartPos As Integer, ByRef numLastPos As Integer) As Single
         Dim sDuration As String
         Dim iInLine As Integer = 0
         Dim iStartPos As Integer
         numLastPos = 0
-        If numStratPos = 0 Then
+        If numStartPos = 0 Then
             iStartPos = strCurrLine.IndexOf(" Dur=")
         Else
-            iStartPos = numStratPos
+            iStartPos = numStartPos
         End If
         If iStartPos > -1 Then
             ' The 5 skips the length of " Dur=", so the value is read from just after the equals
@@ -501,7 +501,7 @@ Partial Public Class frmMain
         Me.ListViewStatsOtherCalls.Sort()
     End Sub
 
-    Private Sub ListViewSQLFrom_ColumnClick1(sender As Object, e As ColumnClickEventArgs) Handles ListViewSQLFrom.ColumnClick
+    Private Sub ListViewSQLFrom_ColumnClick(sender As Object, e As ColumnClickEventArgs) Handles ListViewSQLFrom.ColumnClick
         If lvwSorterSQLFrom Is Nothing Then Exit Sub
         ' Determine if clicked column is already the column that is being sorted.
         If (e.Column = lvwSorterSQLFrom.SortColumn) Then
@@ -535,7 +535,7 @@ Partial Public Class frmMain
         SQLDetails_All.Text = ListViewSQLAll.SelectedItems(0).SubItems(4).Text
 
     End Sub
-    Private Sub ListViewSQLAll_ColumnClick1(sender As Object, e As ColumnClickEventArgs) Handles ListViewSQLAll.ColumnClick
+    Private Sub ListViewSQLAll_ColumnClick(sender As Object, e As ColumnClickEventArgs) Handles ListViewSQLAll.ColumnClick
         If lvwSorterSQLAll Is Nothing Then Exit Sub
         ' Determine if clicked column is already the column that is being sorted.
         If (e.Column = lvwSorterSQLAll.SortColumn) Then
@@ -570,7 +570,7 @@ Partial Public Class frmMain
         SQLDetails_Where.Text = ListViewSQLWhere.SelectedItems(0).SubItems(4).Text
     End Sub
 
-    Private Sub ListViewSQLWhere_ColumnClick1(sender As Object, e As ColumnClickEventArgs) Handles ListViewSQLWhere.ColumnClick
+    Private Sub ListViewSQLWhere_ColumnClick(sender As Object, e As ColumnClickEventArgs) Handles ListViewSQLWhere.ColumnClick
         If lvwSorterSQLWhere Is Nothing Then Exit Sub
         ' Determine if clicked column is already the column that is being sorted.
         If (e.Column = lvwSorterSQLWhere.SortColumn) Then

@@ -1467,7 +1467,7 @@ Partial Public Class frmMain
 	''' Visual Basic checks integer arithmetic by default.
 	''' </summary>
 	Private LineCounter As Integer
-	Private iLineLenght As Integer
+	Private iLineLength As Integer
 	Private iNextStartPos As Integer
 	''' <summary>
 	''' Holds the tree node and trace node most recently added. Indentation is compared against
