@@ -566,7 +566,7 @@ Partial Public Class frmMain
         Me.ListViewSQLAll.Sort()
     End Sub
 
-    Private Sub ListViewSQLWhere_Click1(sender As Object, e As EventArgs) Handles ListViewSQLWhere.Click
+    Private Sub ListViewSQLWhere_Click(sender As Object, e As EventArgs) Handles ListViewSQLWhere.Click
         SQLDetails_Where.Text = ListViewSQLWhere.SelectedItems(0).SubItems(4).Text
     End Sub
 
@@ -599,7 +599,7 @@ Partial Public Class frmMain
         Me.ListViewSQLWhere.Sort()
     End Sub
 
-    Private Sub ListViewSQLFrom_Click1(sender As Object, e As EventArgs) Handles ListViewSQLFrom.Click
+    Private Sub ListViewSQLFrom_Click(sender As Object, e As EventArgs) Handles ListViewSQLFrom.Click
         SQLDetails_From.Text = ListViewSQLFrom.SelectedItems(0).SubItems(4).Text
     End Sub
 
@@ -649,14 +649,6 @@ Partial Public Class frmMain
         If ListViewSQLWhere.SelectedItems.Count > 0 Then
             SQLDetails_Where.Text = ListViewSQLWhere.SelectedItems(0).SubItems(4).Text
         End If
-    End Sub
-
-    Private Sub ListViewSQLWhere_Click(sender As Object, e As EventArgs)
-        SQLDetails_Where.Text = ListViewSQLWhere.SelectedItems(0).SubItems(4).Text
-    End Sub
-
-    Private Sub ListViewSQLFrom_Click(sender As Object, e As EventArgs)
-        SQLDetails_From.Text = ListViewSQLFrom.SelectedItems(0).SubItems(4).Text
     End Sub
 
     Private Sub PrintRecursive(n As TreeNode, sLineNumber As Long)
