@@ -377,7 +377,7 @@ Partial Public Class frmMain
     ''' Shared by every list's Ctrl+C handler. The list copied comes from GetSelectedList, not from
     ''' the sender.
     ''' </summary>
-    Private Sub copyME()
+    Private Sub CopySelectedRows()
         Dim wListView As New ListView
         wListView = GetSelectedList()
 
@@ -406,7 +406,7 @@ Partial Public Class frmMain
     Private Sub ListViewSQLFrom_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ListViewSQLFrom.KeyDown
         If e.KeyCode = Keys.C Then
             If e.Modifiers = Keys.Control Then
-                copyME()
+                CopySelectedRows()
             End If
         End If
     End Sub
@@ -414,7 +414,7 @@ Partial Public Class frmMain
     Private Sub ListViewStatsSelect_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ListViewStatsSelect.KeyDown
         If e.KeyCode = Keys.C Then
             If e.Modifiers = Keys.Control Then
-                copyME()
+                CopySelectedRows()
             End If
         End If
     End Sub
@@ -422,7 +422,7 @@ Partial Public Class frmMain
     Private Sub ListViewStatsDelete_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ListViewStatsDelete.KeyDown
         If e.KeyCode = Keys.C Then
             If e.Modifiers = Keys.Control Then
-                copyME()
+                CopySelectedRows()
             End If
         End If
     End Sub
@@ -430,7 +430,7 @@ Partial Public Class frmMain
     Private Sub ListViewStatsInsert_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ListViewStatsInsert.KeyDown
         If e.KeyCode = Keys.C Then
             If e.Modifiers = Keys.Control Then
-                copyME()
+                CopySelectedRows()
             End If
         End If
     End Sub
@@ -438,7 +438,7 @@ Partial Public Class frmMain
     Private Sub ListViewStatsUpdate_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ListViewStatsUpdate.KeyDown
         If e.KeyCode = Keys.C Then
             If e.Modifiers = Keys.Control Then
-                copyME()
+                CopySelectedRows()
             End If
         End If
     End Sub
@@ -507,7 +507,7 @@ Partial Public Class frmMain
     Private Sub ListViewStatsEvents_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ListViewStatsEvents.KeyDown
         If e.KeyCode = Keys.C Then
             If e.Modifiers = Keys.Control Then
-                copyME()
+                CopySelectedRows()
 
             End If
         End If
@@ -522,18 +522,18 @@ Partial Public Class frmMain
 
         ' Find the Root..
         If wTrueCall = 1 Then
-            FinalRecursion(wPeopleCode, wFunction, wDur)
+            ExternalCallJump(wPeopleCode, wFunction, wDur)
         Else
             Dim aDialog As New Dialog3
-            ' sRETURN is a form field that keeps its value between calls. Clearing it keeps the
-            ' list from an earlier double-click out of this one.
-            sRETURN = ""
+            ' strCollectedCalls is a form field that keeps its value between calls. Clearing it keeps
+            ' the list from an earlier double-click out of this one.
+            strCollectedCalls = ""
             ' Not a True Call.. Collect List
-            FinalRecursionCollectList(wPeopleCode, wFunction)
+            CollectExternalCalls(wPeopleCode, wFunction)
             ' Records are separated by "||" and fields by "|". A string ending in "||" splits with
             ' one empty piece at the end, which the loop skips by stopping at Length - 2. So
             ' "a|b|c|d||" gives two pieces and one row.
-            Dim theList() As String = Split(sRETURN, "||")
+            Dim theList() As String = Split(strCollectedCalls, "||")
 
             For i = 0 To theList.Length - 2
                 ' Each record needs at least four fields, or wLine(3) is out of range. The grid
@@ -552,10 +552,10 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Sub FinalRecursionCollectList(ByVal PeopleCode As String, ByVal PCFunction As String)
+    Private Sub CollectExternalCalls(ByVal PeopleCode As String, ByVal PCFunction As String)
         ' Find the real PeopleCode
         For Each Node As TreeNode In PlanTreeView.Nodes
-            PrintRecursiveCollectList(Node, PeopleCode, PCFunction)
+            CollectExternalCallsRecursive(Node, PeopleCode, PCFunction)
         Next
     End Sub
 

@@ -49,14 +49,14 @@ Partial Public Class frmMain
 
     Private bLoading As Boolean = False
     Private bCancel As Boolean = False
-    Private sRETURN As String = ""
+    Private strCollectedCalls As String = ""
     Private myTrueLinenum As Long = 0
 
     Public Sub New()
         InitializeComponent()
     End Sub
 
-    Private Sub PrintRecursiveCollectList(ByVal n As TreeNode, ByVal PeopleCode As String, ByVal PCFunction As String)
+    Private Sub CollectExternalCallsRecursive(ByVal n As TreeNode, ByVal PeopleCode As String, ByVal PCFunction As String)
         Dim tn As TreeNode
         ' This local shadows the field of the same name, so the field is not changed.
         Dim myTrueLinenum As Integer
@@ -79,14 +79,14 @@ Partial Public Class frmMain
             myDur = Replace(myDur, ")", "")
 
             ' Each match is appended as line|code|function|duration followed by "||" as the record
-            ' separator. sRETURN is never cleared here, so callers must reset it between
+            ' separator. strCollectedCalls is never cleared here, so callers must reset it between
             ' collections.
-            sRETURN = sRETURN + myTrueLinenumx + "|" + PeopleCode + "|" + PCFunction + "|" + myDur + "||"
+            strCollectedCalls = strCollectedCalls + myTrueLinenumx + "|" + PeopleCode + "|" + PCFunction + "|" + myDur + "||"
 
         End If
 
         For Each tn In n.Nodes
-            Me.PrintRecursiveCollectList(tn, PeopleCode, PCFunction)
+            Me.CollectExternalCallsRecursive(tn, PeopleCode, PCFunction)
         Next
     End Sub
 
@@ -95,11 +95,11 @@ Partial Public Class frmMain
         Dim tn As TreeNode
 
         For Each tn In Me.PlanTreeView.Nodes
-            Me.PrintRecursiveExtJump(tn, EventName, EventDur)
+            Me.ExternalJumpRecursive(tn, EventName, EventDur)
         Next
     End Sub
 
-    Private Sub PrintRecursiveExtJump(ByVal n As TreeNode, ByVal EventName As String, ByVal EventDur As String)
+    Private Sub ExternalJumpRecursive(ByVal n As TreeNode, ByVal EventName As String, ByVal EventDur As String)
         Dim tn As TreeNode
 
 
@@ -117,7 +117,7 @@ Partial Public Class frmMain
         End If
 
         For Each tn In n.Nodes
-            Me.PrintRecursiveExtJump(tn, EventName, EventDur)
+            Me.ExternalJumpRecursive(tn, EventName, EventDur)
         Next
 
     End Sub
@@ -126,27 +126,27 @@ Partial Public Class frmMain
         If e.KeyCode = Keys.C Then
             ' The equality test means only Ctrl alone triggers the copy; Ctrl+Shift+C does not.
             If e.Modifiers = Keys.Control Then
-                copyME()
+                CopySelectedRows()
             End If
         End If
     End Sub
     Private Sub ListViewStatsOtherCalls_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ListViewStatsOtherCalls.KeyDown
         If e.KeyCode = Keys.C Then
             If e.Modifiers = Keys.Control Then
-                copyME()
+                CopySelectedRows()
             End If
         End If
     End Sub
 
-    Private Sub FinalRecursion(ByVal PC As String, ByVal Func As String, ByVal dur As String)
+    Private Sub ExternalCallJump(ByVal PC As String, ByVal Func As String, ByVal dur As String)
         Dim tn As TreeNode
 
         For Each tn In Me.PlanTreeView.Nodes
-            Me.PrintRecursiveExtJumpFinal(tn, PC, Func, dur)
+            Me.ExternalCallJumpRecursive(tn, PC, Func, dur)
         Next
     End Sub
 
-    Private Sub PrintRecursiveExtJumpFinal(ByVal n As TreeNode, ByVal PC As String, ByVal Func As String, ByVal Dur As String)
+    Private Sub ExternalCallJumpRecursive(ByVal n As TreeNode, ByVal PC As String, ByVal Func As String, ByVal Dur As String)
         Dim tn As TreeNode
 
 
@@ -165,7 +165,7 @@ Partial Public Class frmMain
 
 
         For Each tn In n.Nodes
-            Me.PrintRecursiveExtJumpFinal(tn, PC, Func, Dur)
+            Me.ExternalCallJumpRecursive(tn, PC, Func, Dur)
         Next
     End Sub
 

@@ -618,7 +618,7 @@ Partial Public Class frmMain
         If e.KeyCode = Keys.C Then
             ' Modifiers must equal Control exactly, so Ctrl+Shift+C does not copy.
             If e.Modifiers = Keys.Control Then
-                copyME()
+                CopySelectedRows()
             End If
         End If
     End Sub
@@ -640,7 +640,7 @@ Partial Public Class frmMain
     Private Sub ListViewSQLWhere_KeyDown(sender As Object, e As KeyEventArgs) Handles ListViewSQLWhere.KeyDown
         If e.KeyCode = Keys.C Then
             If e.Modifiers = Keys.Control Then
-                copyME()
+                CopySelectedRows()
             End If
         End If
     End Sub
@@ -651,11 +651,11 @@ Partial Public Class frmMain
         End If
     End Sub
 
-    Private Sub PrintRecursive(n As TreeNode, sLineNumber As Long)
+    Private Sub JumpRecursive(n As TreeNode, lLineNumber As Long)
 
         ' Tag is read late-bound, so every node must carry an object with a firstRow member, as
         ' AddPlanNode sets.
-        If CLng(n.Tag.firstRow) = sLineNumber Then
+        If CLng(n.Tag.firstRow) = lLineNumber Then
 
             ' Tab 1 is shown before the tree is focused and the node selected.
             TabMain.SelectedIndex = 1
@@ -667,18 +667,18 @@ Partial Public Class frmMain
         ' The walk keeps going after a match, so when several nodes share a row, the last one
         ' reached depth-first stays selected.
         For Each subnode As TreeNode In n.Nodes
-            PrintRecursive(subnode, sLineNumber)
+            JumpRecursive(subnode, lLineNumber)
         Next
     End Sub
 
     ''' <summary>
-    ''' Searches all roots depth-first for the node whose first trace row equals sLineNumber.
+    ''' Searches all roots depth-first for the node whose first trace row equals lLineNumber.
     ''' Nothing changes if none matches.
     ''' </summary>
-    Public Sub jump(sLineNumber As Long)
+    Public Sub jump(lLineNumber As Long)
 
         For Each n As TreeNode In PlanTreeView.Nodes
-            PrintRecursive(n, sLineNumber)
+            JumpRecursive(n, lLineNumber)
         Next
     End Sub
 
