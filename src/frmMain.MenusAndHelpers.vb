@@ -206,7 +206,7 @@ Partial Public Class frmMain
     ) As String
         Dim md5Provider As MD5CryptoServiceProvider = New MD5CryptoServiceProvider()
         Dim lo_hash_high, lo_hash_low As UInt64
-        Dim hash_str As UInt64
+        Dim hash_value As UInt64
         Dim sql_id As String = ""
         Dim alphabet As String = "0123456789abcdfghjkmnpqrstuvwxyz"
         Dim byt_hash_high(3), byt_hash_low(3) As UInt32
@@ -240,7 +240,7 @@ Partial Public Class frmMain
 
         ' Both halves are below 2^32, so shifting one by 32 and adding the other cannot overflow;
         ' the plus acts as a bitwise OR.
-        hash_str = (lo_hash_high << 32) + lo_hash_low
+        hash_value = (lo_hash_high << 32) + lo_hash_low
 
         ' Thirteen 5-bit digits take 65 bits, but the value has 64, so the leading digit (shift
         ' 60) only reaches 0 to 15. Each digit is prepended, so the lowest bits end up as the last
@@ -248,7 +248,7 @@ Partial Public Class frmMain
         For i As Integer = 0 To 12
             ' The remainder of 32 gives an index from 0 to 31, one for each of the 32 alphabet
             ' characters.
-            sql_id = alphabet(Convert.ToInt32(Decimal.Remainder(hash_str >> (i * 5), 32))) & sql_id
+            sql_id = alphabet(Convert.ToInt32(Decimal.Remainder(hash_value >> (i * 5), 32))) & sql_id
         Next
 
         Return sql_id
@@ -312,7 +312,7 @@ Partial Public Class frmMain
     Private Sub CopySelectionToClipboard(ByVal bSqlOnly As Boolean)
 
         Dim arrExportColumnWidths As New ArrayList
-        Dim lngCol As Integer = -1
+        Dim iLastCol As Integer = -1
         Dim lvw As ListView = Nothing
 
         Dim strText As String
@@ -324,7 +324,7 @@ Partial Public Class frmMain
         If (Not lvw Is Nothing) AndAlso lvw.SelectedItems.Count > 0 Then
             strText = ""
             strNextItem = ""
-            lngCol = lvw.Columns.Count - 1
+            iLastCol = lvw.Columns.Count - 1
             'Find longest cell content for each column
             For iColumnCount As Integer = 0 To lvw.Columns.Count - 1
                 arrExportColumnWidths.Add(lvw.Columns(iColumnCount).Text.ToString.TrimEnd.Length)
@@ -359,9 +359,9 @@ Partial Public Class frmMain
 
                 'Now we build the rows of the selected listview
                 If bSqlOnly = True Then
-                    ' Copies only the last column of each row, because lngCol is the last column
+                    ' Copies only the last column of each row, because iLastCol is the last column
                     ' index.
-                    strText = strText & (lvw.SelectedItems(iRowCount).SubItems(lngCol).Text)
+                    strText = strText & (lvw.SelectedItems(iRowCount).SubItems(iLastCol).Text)
                 Else
                     For iColumnCount As Integer = 0 To lvw.SelectedItems(iRowCount).SubItems.Count - 1
                         strNextItem = lvw.SelectedItems(iRowCount).SubItems(iColumnCount).Text
@@ -550,14 +550,14 @@ Partial Public Class frmMain
         startInfo.UseShellExecute = bUseShell
         startInfo.CreateNoWindow = bNoWindow
 
-        Dim sqlformatterProcess As New Process
+        Dim startedProcess As New Process
 
         Try
-            'Start the process sqlformatter.exe
-            sqlformatterProcess = Process.Start(startInfo)
+            'Start the process
+            startedProcess = Process.Start(startInfo)
             'Wait until the process passes back an exit code 
-            If bWaitForExit AndAlso sqlformatterProcess IsNot Nothing Then
-                sqlformatterProcess.WaitForExit()
+            If bWaitForExit AndAlso startedProcess IsNot Nothing Then
+                startedProcess.WaitForExit()
             End If
 
             Return True

@@ -29,13 +29,13 @@ Partial Public Class frmMain
         iNbrOfFetches = 0
         bWhereClause = False
         iNbrOfBinds = 0
-        Dim trFrom As String
-        Dim iStartFrom As Integer
-        Dim iCurrentNode As Integer
+        Dim strFrom As String
+        Dim iStartCharPos As Integer
+        Dim iStartRow As Integer
         Dim iFirstRow As Integer
         'First Project the FROM clause line number
-        iStartFrom = iFirstCharPos
-        iCurrentNode = lCurrLineNumber
+        iStartCharPos = iFirstCharPos
+        iStartRow = lCurrLineNumber
         'Now Continue searching for the SQL
         'First Get the FROM Clause and PS Tables
         Dim strUpperLine As String
@@ -75,18 +75,18 @@ Partial Public Class frmMain
             strToken = GetNextAtom(iStartPos, iStartPos)
         End While
         'Move to beginning
-        trFrom = GetNextAtom(iStartPos, iStartPos).ToUpper
+        strFrom = GetNextAtom(iStartPos, iStartPos).ToUpper
         'check for PS table
-        If trFrom.StartsWith("PS_") Or trFrom.StartsWith("PS") Then bWhereClause = True
+        If strFrom.StartsWith("PS_") Or strFrom.StartsWith("PS") Then bWhereClause = True
         'Search PS Tables
         While True
             strToken = GetNextAtom(iStartPos, iStartPos).ToUpper
             If strToken = "" OrElse strToken = "WHERE" OrElse (strToken = "ORDER" AndAlso GetNextAtom(iStartPos, iStartPos).ToUpper = "BY") Then
                 Exit While
             End If
-            ' trFrom gathers every token between FROM and WHERE or ORDER BY, including aliases and
+            ' strFrom gathers every token between FROM and WHERE or ORDER BY, including aliases and
             ' commas. It is the key that groups selects in arrSelectSearch.
-            trFrom = trFrom & " " & strToken
+            strFrom = strFrom & " " & strToken
             If strToken.Length > 3 Then
                 If strToken.Substring(0, 3) = "PS_" Then bWhereClause = True
             End If
@@ -188,12 +188,12 @@ Partial Public Class frmMain
 
         'Select Clause is built and now can be added
 
-        iCount = arrSelectSearch.IndexOf(trFrom)
+        iCount = arrSelectSearch.IndexOf(strFrom)
         Dim objTraceNode As TraceNodeDefn
         If iCount = -1 Then
-            arrSelectSearch.Add(trFrom)
+            arrSelectSearch.Add(strFrom)
             sqlStmt = New SQLDefn
-            sqlStmt.fromClause = trFrom
+            sqlStmt.fromClause = strFrom
             sqlStmt.durationExec = fDurationFirstPart
             sqlStmt.durationFetch = fFetchTime
             sqlStmt.nbrOfCalls = 1
@@ -218,7 +218,7 @@ Partial Public Class frmMain
 
 
         'Add a node to the Tree View
-        Dim trNode As TreeNode = AddPlanNode("SELECT FROM " & trFrom, iImgNbr, False, iStartFrom, iCurrentNode)
+        Dim trNode As TreeNode = AddPlanNode("SELECT FROM " & strFrom, iImgNbr, False, iStartCharPos, iStartRow)
         objTraceNode = objLastTraceNode
         objTraceNode.firstRow = iFirstRow
         ' When strLastLine holds a line, that line belongs to whatever follows this select, so the
@@ -235,7 +235,7 @@ Partial Public Class frmMain
 
         objSQL.SubType = "SELECT"
         objSQL.SQLID = getMD5Hash(strSelect)
-        objSQL.SQL_From = trFrom
+        objSQL.SQL_From = strFrom
         Dim ip As Integer
         Dim lp As Integer
         ' InStr and Mid are 1-based. With "SELECT A FROM PS_X WHERE B=1 ORDER BY A" the slice is "
@@ -288,37 +288,37 @@ Partial Public Class frmMain
         fFetchTime = 0
         iNbrOfFetches = 0
         iNbrOfBinds = 0
-        Dim objArr As System.Collections.ArrayList
-        Dim objArr1 As System.Collections.ArrayList
-        Dim iFirstPos As Integer
-        Dim strDecType As String
+        Dim arrStatements As System.Collections.ArrayList
+        Dim arrSearch As System.Collections.ArrayList
+        Dim iFirstRow As Integer
+        Dim strSQLType As String
         Dim strOperator As String
-        Dim iStartFrom As Integer
-        Dim iCurrentNode As Integer
-        iCurrentNode = lCurrLineNumber
-        iStartFrom = iFirstCharPos
+        Dim iStartCharPos As Integer
+        Dim iStartRow As Integer
+        iStartRow = lCurrLineNumber
+        iStartCharPos = iFirstCharPos
 
         Dim strUpperLine As String
         strUpperLine = strCurrLine.ToUpper
         iStartPos = strUpperLine.IndexOf("COM STMT=INSERT")
         If iStartPos > -1 Then
-            objArr1 = arrInsertSearch
-            objArr = arrInsert
-            strDecType = "insert"
+            arrSearch = arrInsertSearch
+            arrStatements = arrInsert
+            strSQLType = "insert"
             strOperator = "INSERT INTO "
         Else
             iStartPos = strUpperLine.IndexOf("COM STMT=UPDATE")
             If iStartPos > -1 Then
-                objArr1 = arrUpdateSearch
-                objArr = arrUpdate
-                strDecType = "update"
+                arrSearch = arrUpdateSearch
+                arrStatements = arrUpdate
+                strSQLType = "update"
                 strOperator = "UPDATE "
             Else
                 iStartPos = strUpperLine.IndexOf("COM STMT=DELETE")
                 If iStartPos > -1 Then
-                    objArr1 = arrDeleteSearch
-                    objArr = arrDelete
-                    strDecType = "delete"
+                    arrSearch = arrDeleteSearch
+                    arrStatements = arrDelete
+                    strSQLType = "delete"
                     strOperator = "DELETE FROM "
                 Else
                     Return False
@@ -329,16 +329,16 @@ Partial Public Class frmMain
         'First Get the FROM Clause and PS Tables
         Dim strSQLStatement As String = strUpperLine.Substring(iStartPos + 9, strUpperLine.Length - iStartPos - 9)
         iStartPos += 15
-        iFirstPos = lCurrLineNumber
+        iFirstRow = lCurrLineNumber
         iLineLength = strCurrLine.Length
 
         ' INSERT INTO and DELETE FROM have one keyword before the table name, and UPDATE has none.
-        If Not strDecType = "update" Then GetNextAtom(iStartPos, iStartPos).ToUpper()
-        Dim strTMPFrom As String = GetNextAtom(iStartPos, iStartPos).ToUpper()
+        If Not strSQLType = "update" Then GetNextAtom(iStartPos, iStartPos).ToUpper()
+        Dim strFrom As String = GetNextAtom(iStartPos, iStartPos).ToUpper()
 
         ' Cuts a column list fixed to the table name, so "PS_X(A,B)" is grouped as "PS_X".
-        iStartPos = strTMPFrom.IndexOf("(")
-        If iStartPos > -1 Then strTMPFrom = strTMPFrom.Substring(0, iStartPos)
+        iStartPos = strFrom.IndexOf("(")
+        If iStartPos > -1 Then strFrom = strFrom.Substring(0, iStartPos)
 
 
         ' Unlike GetSelect, no lines after EXE are read. Every duration up to and including the
@@ -356,42 +356,42 @@ Partial Public Class frmMain
             End If
             If strReadLine.EndsWith("EXE") OrElse strReadLine.EndsWith("Disconnect") Then
                 strSQLStatement = ReplaceBind(strSQLStatement, arrBind, iNbrOfBinds)
-                iCount = objArr1.IndexOf(strTMPFrom)
+                iCount = arrSearch.IndexOf(strFrom)
                 If iCount = -1 Then
-                    objArr1.Add(strTMPFrom)
+                    arrSearch.Add(strFrom)
                     sqlStmt = New SQLDefn
-                    sqlStmt.fromClause = strTMPFrom
+                    sqlStmt.fromClause = strFrom
                     sqlStmt.durationExec = fDuration
                     sqlStmt.durationFetch = fFetchTime
                     sqlStmt.nbrOfCalls = 1
                     sqlStmt.nbrOfFetch = iNbrOfFetches
                     sqlStmt.SelectStatement = strSQLStatement
-                    objArr.Add(sqlStmt)
+                    arrStatements.Add(sqlStmt)
                 Else
-                    sqlStmt = objArr(iCount)
+                    sqlStmt = arrStatements(iCount)
                     sqlStmt.durationExec += fDuration
                     sqlStmt.durationFetch += fFetchTime
                     sqlStmt.nbrOfCalls += 1
                     sqlStmt.nbrOfFetch += iNbrOfFetches
                 End If
                 ' Insert, update and delete nodes always use image 1, whatever their duration.
-                Dim trNode As TreeNode = AddPlanNode(strOperator & strTMPFrom, 1, False, iStartFrom, iCurrentNode)
+                Dim trNode As TreeNode = AddPlanNode(strOperator & strFrom, 1, False, iStartCharPos, iStartRow)
                 Dim objTraceNode As TraceNodeDefn = objLastTraceNode
-                objTraceNode.firstRow = iFirstPos
+                objTraceNode.firstRow = iFirstRow
                 objTraceNode.lastRow = lCurrLineNumber
                 objTraceNode.duration = fDuration + fFetchTime
                 objTraceNode.sQLStatement = strSQLStatement
                 trNode.Text = trNode.Text & "    (Dur=" & (objTraceNode.duration).ToString("N3") & ")"
-                AddToAllSQL(strSQLStatement, objTraceNode.duration, iNbrOfFetches, iFirstPos)
+                AddToAllSQL(strSQLStatement, objTraceNode.duration, iNbrOfFetches, iFirstRow)
 
                 'Now add to the ALL_MY_SQL collection
                 Dim objSQL As Element = New Element
                 objSQL.Type = "SQL"
-                objSQL.SubType = strDecType.ToUpper
-                objSQL.SQL_From = strTMPFrom
+                objSQL.SubType = strSQLType.ToUpper
+                objSQL.SQL_From = strFrom
                 objSQL.SQLID = getMD5Hash(strSQLStatement)
                 objSQL.Duration = objTraceNode.duration
-                objSQL.LineNumber = iFirstPos
+                objSQL.LineNumber = iFirstRow
                 ALL_MY_SQL.Add(objSQL)
                 Return True
             Else
@@ -476,14 +476,14 @@ Partial Public Class frmMain
         Try
             Me.Cursor = Cursors.WaitCursor
             Dim nodeTraceDetail As New TraceNodeDefn
-            Dim lngPos As Integer
+            Dim iTabPos As Integer
 
             nodeTraceDetail = CType(PlanTreeView.SelectedNode.Tag, TraceNodeDefn)
             TraceDetailBox.Select()
             ' Highlights the detail text from the node's first character up to the next tab
             ' character. InStr counts from 1, firstCharPos from 0.
-            lngPos = InStr(nodeTraceDetail.firstCharPos + 1, TraceDetailBox.Text, vbTab, CompareMethod.Text)
-            TraceDetailBox.Select(nodeTraceDetail.firstCharPos, (lngPos - nodeTraceDetail.firstCharPos))
+            iTabPos = InStr(nodeTraceDetail.firstCharPos + 1, TraceDetailBox.Text, vbTab, CompareMethod.Text)
+            TraceDetailBox.Select(nodeTraceDetail.firstCharPos, (iTabPos - nodeTraceDetail.firstCharPos))
             PlanTreeView.Focus()
             Me.Cursor = Cursors.Default
         Catch ex As Exception
@@ -514,13 +514,13 @@ Partial Public Class frmMain
         WriteSelects(ListViewStatsSelect, "Select")
 
         'Write Inserts collection
-        WriteInsert(ListViewStatsInsert, arrInsert, "Insert")
+        WriteOtherSQL(ListViewStatsInsert, arrInsert, "Insert")
 
         'Write Updates collection
-        WriteInsert(ListViewStatsUpdate, arrUpdate, "Update")
+        WriteOtherSQL(ListViewStatsUpdate, arrUpdate, "Update")
 
         'Write Deletes collection
-        WriteInsert(ListViewStatsDelete, arrDelete, "Delete")
+        WriteOtherSQL(ListViewStatsDelete, arrDelete, "Delete")
 
         'Write SQL by from clause
         WriteSQLByFrom()
@@ -656,7 +656,7 @@ Partial Public Class frmMain
     ''' Shared by the insert, update and delete lists. Each row shows exec duration only, while the
     ''' total also includes fetch duration.
     ''' </summary>
-    Private Sub WriteInsert(ByVal objListView As ListView, _
+    Private Sub WriteOtherSQL(ByVal objListView As ListView, _
                             ByVal arrList As ArrayList, _
                             ByVal strTitle As String)
         Dim lTotalCalls As Long = 0
@@ -771,17 +771,17 @@ Partial Public Class frmMain
     ''' Adds one row per execution. The hash column lets the same statement text be matched across
     ''' rows.
     ''' </summary>
-    Private Sub AddToAllSQL(ByVal strTitle As String, ByVal fDuration As Single, ByVal iFetches As Integer, ByVal iLineNbr As Integer)
+    Private Sub AddToAllSQL(ByVal strSQL As String, ByVal fDuration As Single, ByVal iFetches As Integer, ByVal iLineNbr As Integer)
         Dim strWorkSQL As String
-        Dim obj1 As New ListViewItem(iLineNbr.ToString)
+        Dim listItem As New ListViewItem(iLineNbr.ToString)
 
-        strWorkSQL = getMD5Hash(strTitle)
+        strWorkSQL = getMD5Hash(strSQL)
 
-        obj1.SubItems.Add(FloatToString(fDuration))
-        obj1.SubItems.Add(iFetches.ToString)
-        obj1.SubItems.Add(strWorkSQL)
-        obj1.SubItems.Add(strTitle)
-        ListViewSQLAll.Items.Add(obj1)
+        listItem.SubItems.Add(FloatToString(fDuration))
+        listItem.SubItems.Add(iFetches.ToString)
+        listItem.SubItems.Add(strWorkSQL)
+        listItem.SubItems.Add(strSQL)
+        ListViewSQLAll.Items.Add(listItem)
     End Sub
 
 #End Region 'End Statistics

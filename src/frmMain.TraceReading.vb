@@ -64,15 +64,15 @@ Partial Public Class frmMain
 
         Application.DoEvents()
 
-        ' Here starttime and endtime hold whole seconds, so nanoseconds is a seconds count for
+        ' Here starttime and endtime hold whole seconds, so elapsedTime is a seconds count for
         ' this timing; GetFunctions reuses the same fields in milliseconds.
         starttime = DateTime.Now.Ticks / TimeSpan.TicksPerSecond
 
         If PopulateTraceTextBox(strFilename) = True Then  ' open file and Check for valid Trace File
 
             endtime = DateTime.Now.Ticks / TimeSpan.TicksPerSecond
-            nanoseconds = endtime - starttime
-            Debug.Print("PopulateTraceTextBox: " & nanoseconds.ToString & " seconds")
+            elapsedTime = endtime - starttime
+            Debug.Print("PopulateTraceTextBox: " & elapsedTime.ToString & " seconds")
             '===================
             ToolStripProgressBar2.Visible = True
             ToolStripProgressBar2.Value = 0
@@ -267,7 +267,7 @@ Partial Public Class frmMain
             Exit Sub
         End Try
 
-        Dim strFunctionPlace, BlankLine As String
+        Dim strErrorText, BlankLine As String
         ' Suppress tree repainting while nodes are added; EndUpdate below redraws once.
         PlanTreeView.BeginUpdate()
 
@@ -303,7 +303,7 @@ Partial Public Class frmMain
                     ' Marker lines go to the error pane prefixed with myTrueLinenum. InStr is
                     ' 1-based, so "= 1" requires the text to start the line, including the two
                     ' leading spaces of the detail lines.
-                    strFunctionPlace &= myTrueLinenum & " " & strCurrLine & vbCrLf
+                    strErrorText &= myTrueLinenum & " " & strCurrLine & vbCrLf
                 End If
                 'Catch Functions started much later in trace files so need to narrow down the search
                 If GetFunctions() = False AndAlso GetOtherFunctionCalls() = False AndAlso GetSQL() = False Then
@@ -313,12 +313,12 @@ Partial Public Class frmMain
         Catch ex As Exception
             ' Any exception ends the whole read; later lines are not processed, but what was
             ' gathered so far is kept and shown.
-            strFunctionPlace &= "Failed to process line# " & myTrueLinenum & ": " & strCurrLine & vbCrLf & ex.Message & vbCrLf
+            strErrorText &= "Failed to process line# " & myTrueLinenum & ": " & strCurrLine & vbCrLf & ex.Message & vbCrLf
 
             MsgBox("Unable to fully process this file!" & vbCrLf & "Line # " & myTrueLinenum & " contains unusual formatting or characters. Please edit the file with a text editor and tray again.", MsgBoxStyle.Critical, "Trace Magic")
 
         End Try
-        rtbErrors.Text = strFunctionPlace
+        rtbErrors.Text = strErrorText
         srReadLine.Close()
         PlanTreeView.EndUpdate()
 
@@ -332,19 +332,19 @@ Partial Public Class frmMain
     Private Function GetFunctions() As Boolean
         '=== Obtain the name of the function, method, getter or setter
         Dim begPos As Integer = 0  'declare and initialize begin character position
-        Dim string1, string2 As String
+        Dim strFunctionName, strPeopleCodeName As String
         Dim CurrFunction As FunctionDefn
         Dim retVal As Single = 0
         Dim intLoc As Integer = 0  ' used to hold location of get duration call result
         Dim PCtemp, tagName As String
-        Dim caughtError, ActualTraceStart, EndOfFunction As Boolean
+        Dim bExternalCall, ActualTraceStart, EndOfFunction As Boolean
 
 
-        string1 = ""
-        string2 = ""
+        strFunctionName = ""
+        strPeopleCodeName = ""
         PCtemp = ""
         tagName = ""
-        caughtError = False
+        bExternalCall = False
         ActualTraceStart = False
         EndOfFunction = False
 
@@ -353,15 +353,15 @@ Partial Public Class frmMain
             GetNextAtom(begPos, begPos)  ' move to Date
             GetNextAtom(begPos, begPos)  ' move to Time
             GetNextAtom(begPos, begPos)  ' move to Function Name
-            string1 = GetNextAtom(begPos, begPos)  ' get Function Name
-            string2 = GetNextAtom(begPos, begPos)  ' get PC name
+            strFunctionName = GetNextAtom(begPos, begPos)  ' get Function Name
+            strPeopleCodeName = GetNextAtom(begPos, begPos)  ' get PC name
             iLineLength = strCurrLine.Length
             ' A function name of "." means the start line carries none, so the node shows only
-            ' string2, with 7 instead of 3.
-            If string1 <> "." Then
-                AddPlanNode(string1 & " --- " & string2, 3, True, iFirstCharPos, lCurrLineNumber)
+            ' strPeopleCodeName, with 7 instead of 3.
+            If strFunctionName <> "." Then
+                AddPlanNode(strFunctionName & " --- " & strPeopleCodeName, 3, True, iFirstCharPos, lCurrLineNumber)
             Else
-                AddPlanNode(string2, 7, True, iFirstCharPos, lCurrLineNumber)
+                AddPlanNode(strPeopleCodeName, 7, True, iFirstCharPos, lCurrLineNumber)
             End If
 
             ' iLevel tracks call depth: up one per start line, down one per end line, and compared
@@ -386,12 +386,12 @@ Partial Public Class frmMain
             Else
                 EndOfFunction = True
                 iLevel -= 1
-                caughtError = False
+                bExternalCall = False
             End If
         Else
             EndOfFunction = True
             iLevel -= 1
-            caughtError = True
+            bExternalCall = True
         End If
 
         ' 11 is the length of both "<<< end-ext" and ">>>>> Begin"; after "<<< end" (7 characters)
@@ -399,8 +399,8 @@ Partial Public Class frmMain
         begPos += 11
         If ActualTraceStart = False Then
             GetNextAtom(begPos, begPos)  ' get First space
-            string1 = GetNextAtom(begPos, begPos)  ' get Function Name
-            string2 = GetNextAtom(begPos, begPos)  ' get PC name
+            strFunctionName = GetNextAtom(begPos, begPos)  ' get Function Name
+            strPeopleCodeName = GetNextAtom(begPos, begPos)  ' get PC name
 
             intLoc = 0
             ' Only end-marker lines get a duration; the ">>>>> Begin" path leaves retVal at 0, so
@@ -410,7 +410,7 @@ Partial Public Class frmMain
         Else
             ' Function existed prior to trace start
 
-            string2 = GetNextAtom(begPos, begPos)  ' get PC name
+            strPeopleCodeName = GetNextAtom(begPos, begPos)  ' get PC name
 
             If srReadLine.Peek > -1 Then
                 LineCounter += 1  ' Increment Line Counter
@@ -422,25 +422,25 @@ Partial Public Class frmMain
                 If begPos > -1 Then
                     begPos += 8
                     intLoc = 0
-                    string1 = "method:   " & GetNextAtom(begPos, intLoc)  ' get method Name
+                    strFunctionName = "method:   " & GetNextAtom(begPos, intLoc)  ' get method Name
                 Else
                     begPos = strCurrLine.IndexOf(": function")
                     If begPos > -1 Then
                         begPos += 10
                         intLoc = 0
-                        string1 = "function: " & GetNextAtom(begPos, intLoc)  ' get function Name
+                        strFunctionName = "function: " & GetNextAtom(begPos, intLoc)  ' get function Name
                     Else
                         begPos = strCurrLine.IndexOf(": get")
                         If begPos > -1 Then
                             begPos += 5
                             intLoc = 0
-                            string1 = "get:      " & GetNextAtom(begPos, intLoc)  ' get Get Name
+                            strFunctionName = "get:      " & GetNextAtom(begPos, intLoc)  ' get Get Name
                         Else
                             begPos = strCurrLine.IndexOf(": set")
                             If begPos > -1 Then
                                 begPos += 5
                                 intLoc = 0
-                                string1 = "set:      " & GetNextAtom(begPos, intLoc)  ' get set Name
+                                strFunctionName = "set:      " & GetNextAtom(begPos, intLoc)  ' get set Name
                             Else
                                 ' Hand the read-ahead line back to ReadFile through strLastLine so
                                 ' the next pass processes it instead of dropping it.
@@ -452,10 +452,10 @@ Partial Public Class frmMain
             End If
         End If
 
-        If caughtError = True Then
-            tagName = "Ext" & "~" & string1 & "~" & string2
+        If bExternalCall = True Then
+            tagName = "Ext" & "~" & strFunctionName & "~" & strPeopleCodeName
         Else
-            tagName = "Int" & "~" & string1 & "~" & string2
+            tagName = "Int" & "~" & strFunctionName & "~" & strPeopleCodeName
         End If
 
         starttime = DateTime.Now.Ticks / TimeSpan.TicksPerMillisecond
@@ -468,9 +468,9 @@ Partial Public Class frmMain
             arrFunctionSearch.Add(tagName)
             CurrFunction = New FunctionDefn
             With CurrFunction
-                .functionName = string1
-                .peoplecodeName = string2
-                .externalCall = caughtError
+                .functionName = strFunctionName
+                .peoplecodeName = strPeopleCodeName
+                .externalCall = bExternalCall
                 .nbrOfCalls = 1
                 .totalDuration = retVal
             End With
@@ -483,8 +483,8 @@ Partial Public Class frmMain
             End With
         End If
         endtime = DateTime.Now.Ticks / TimeSpan.TicksPerMillisecond
-        nanoseconds = endtime - starttime
-        FunctionSearchTime += nanoseconds
+        elapsedTime = endtime - starttime
+        FunctionSearchTime += elapsedTime
 
 
         If EndOfFunction = True Then
@@ -521,7 +521,7 @@ Partial Public Class frmMain
         ' begin x-call at position 1
         Dim CurrFunction As FunctionDefn
         Dim begPos As Integer = strCurrLine.IndexOf("    call ")
-        Dim string1, string2, tagName As String
+        Dim strCallType, strCallName, tagName As String
         Dim FuncIdx As Integer
 
         If begPos = -1 Then Return False 'line does not contain x-call
@@ -529,21 +529,21 @@ Partial Public Class frmMain
 
         ' 9 is the length of "    call ", leading spaces included.
         begPos += 9
-        string1 = GetNextAtom(begPos, begPos)
-        string2 = GetNextAtom(begPos, begPos)
+        strCallType = GetNextAtom(begPos, begPos)
+        strCallName = GetNextAtom(begPos, begPos)
 
         ' Map the short call kinds so "int", "getter" and "setter" are counted under "internal",
         ' "get" and "set".
-        Select Case string1
+        Select Case strCallType
             Case "int"
-                string1 = "internal"
+                strCallType = "internal"
             Case "getter"
-                string1 = "get"
+                strCallType = "get"
             Case "setter"
-                string1 = "set"
+                strCallType = "set"
         End Select
 
-        tagName = string1 & "~" & string2
+        tagName = strCallType & "~" & strCallName
         ' arrCallSearch and arrCall are parallel in the same way, but the key has no Int/Ext
         ' prefix, e.g. "get~p".
         FuncIdx = arrCallSearch.IndexOf(tagName)
@@ -552,8 +552,8 @@ Partial Public Class frmMain
             arrCallSearch.Add(tagName)
             CurrFunction = New FunctionDefn
             With CurrFunction
-                .functionName = string1
-                .peoplecodeName = string2
+                .functionName = strCallType
+                .peoplecodeName = strCallName
                 .nbrOfCalls = 1
             End With
             arrCall.Add(CurrFunction)
@@ -565,7 +565,7 @@ Partial Public Class frmMain
         End If
 
         ' The call node is added without changing iLevel.
-        AddPlanNode(string1 & " --- " & string2, 7, True, iFirstCharPos, lCurrLineNumber)
+        AddPlanNode(strCallType & " --- " & strCallName, 7, True, iFirstCharPos, lCurrLineNumber)
 
         Return True
     End Function

@@ -1488,12 +1488,12 @@ Partial Public Class frmMain
 	Private filesize As Long
 
     ''' <summary>
-    ''' starttime and endtime are whole numbers, while nanoseconds and the elapsed totals below are
+    ''' starttime and endtime are whole numbers, while elapsedTime and the elapsed totals below are
     ''' Double. Dividing into them keeps fractions that a Long would drop.
     ''' </summary>
     Private starttime As Long
     Private endtime As Long
-    Private nanoseconds As Double
+    Private elapsedTime As Double
     Private FunctionSearchTime As Double 'Elapsed Time performing Function Search 
 
     Private TotalReadandWriteTime As Double
