@@ -24,8 +24,8 @@ Public Class FunctionDefn
     ''' The key is the line number. Hashtable.Add throws ArgumentException on a duplicate key, so
     ''' each line can be added only once.
     ''' </summary>
-    Public Overridable Sub setarrLineRef(h1 As Object, strKey As Long)
-        mvararrLineRef.Add(Convert.ToInt64(strKey), h1)
+    Public Overridable Sub setarrLineRef(h1 As Object, lKey As Long)
+        mvararrLineRef.Add(lKey, h1)
     End Sub
 
     ''' <summary>

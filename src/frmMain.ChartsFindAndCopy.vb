@@ -238,13 +238,13 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub CopyToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CopyToolStripMenuItem.Click
-        Dim wListView As New ListView
+        Dim wListView As ListView
         wListView = GetSelectedList()
 
         Dim SaveLine As String = ""
         Dim H As Integer = 0
         Dim aStringBuilder As System.Text.StringBuilder = New System.Text.StringBuilder
-        For H = 0 To CInt(wListView.Columns.Count - 1)
+        For H = 0 To wListView.Columns.Count - 1
             SaveLine = SaveLine & wListView.Columns.Item(H).Text & vbTab
         Next
         ' The header row ends with a trailing tab. It also keeps the text non-empty, which
@@ -258,7 +258,7 @@ Partial Public Class frmMain
                 ' SubItems(0) is the item's own text, so the loop starts at 1 and lvi.Text is put
                 ' in front afterwards. A row "1.5" with sub-items "3" and "X" becomes "1.5", tab,
                 ' "3", tab, "X".
-                For I = 1 To CInt(lvi.SubItems.Count - 1)
+                For I = 1 To lvi.SubItems.Count - 1
                     aLine = aLine & vbTab & lvi.SubItems(I).Text
                 Next
                 aLine = lvi.Text & aLine
@@ -279,18 +279,18 @@ Partial Public Class frmMain
                 ' The three SQL boxes copy their whole text; the trace box copies only its current
                 ' selection.
                 SQLDetails_From.SelectAll()
-                If SQLDetails_From.SelectedText <> "" Then Clipboard.SetText(SQLDetails_From.SelectedText.ToString)
+                If SQLDetails_From.SelectedText <> "" Then Clipboard.SetText(SQLDetails_From.SelectedText)
 
             Case "SQLDetails_Where"
                 SQLDetails_Where.SelectAll()
-                If SQLDetails_Where.SelectedText <> "" Then Clipboard.SetText(SQLDetails_Where.SelectedText.ToString)
+                If SQLDetails_Where.SelectedText <> "" Then Clipboard.SetText(SQLDetails_Where.SelectedText)
 
             Case "SQLDetails_All"
                 SQLDetails_All.SelectAll()
-                If SQLDetails_All.SelectedText <> "" Then Clipboard.SetText(SQLDetails_All.SelectedText.ToString)
+                If SQLDetails_All.SelectedText <> "" Then Clipboard.SetText(SQLDetails_All.SelectedText)
 
             Case "TraceDetail"
-                If TraceDetailBox.SelectedText <> "" Then Clipboard.SetText(TraceDetailBox.SelectedText.ToString)
+                If TraceDetailBox.SelectedText <> "" Then Clipboard.SetText(TraceDetailBox.SelectedText)
 
             Case Else
 
@@ -348,13 +348,13 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub CopyToolStripButton_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim wListView As New ListView
+        Dim wListView As ListView
         wListView = GetSelectedList()
 
         Dim SaveLine As String = ""
         Dim H As Integer = 0
         Dim aStringBuilder As System.Text.StringBuilder = New System.Text.StringBuilder
-        For H = 0 To CInt(wListView.Columns.Count - 1)
+        For H = 0 To wListView.Columns.Count - 1
             SaveLine = SaveLine & wListView.Columns.Item(H).Text & vbTab
         Next
         aStringBuilder.AppendLine(SaveLine)
@@ -363,7 +363,7 @@ Partial Public Class frmMain
             If lvi.Selected Then
                 Dim I As Integer
                 Dim aLine As String = ""
-                For I = 1 To CInt(lvi.SubItems.Count - 1)
+                For I = 1 To lvi.SubItems.Count - 1
                     aLine = aLine & vbTab & lvi.SubItems(I).Text
                 Next
                 aLine = lvi.Text & aLine
@@ -378,13 +378,13 @@ Partial Public Class frmMain
     ''' the sender.
     ''' </summary>
     Private Sub CopySelectedRows()
-        Dim wListView As New ListView
+        Dim wListView As ListView
         wListView = GetSelectedList()
 
         Dim SaveLine As String = ""
         Dim H As Integer = 0
         Dim aStringBuilder As System.Text.StringBuilder = New System.Text.StringBuilder
-        For H = 0 To CInt(wListView.Columns.Count - 1)
+        For H = 0 To wListView.Columns.Count - 1
             SaveLine = SaveLine & wListView.Columns.Item(H).Text & vbTab
         Next
         aStringBuilder.AppendLine(SaveLine)
@@ -393,7 +393,7 @@ Partial Public Class frmMain
             If lvi.Selected Then
                 Dim I As Integer
                 Dim aLine As String = ""
-                For I = 1 To CInt(lvi.SubItems.Count - 1)
+                For I = 1 To lvi.SubItems.Count - 1
                     aLine = aLine & vbTab & lvi.SubItems(I).Text
                 Next
                 aLine = lvi.Text & aLine
@@ -472,7 +472,7 @@ Partial Public Class frmMain
 
             For i = 0 To PlanTreeView.Nodes.Count - 1
                 If InStr(PlanTreeView.Nodes(i).Text, wFunctionName) Then
-                    Dim theDef As New TraceNodeDefn
+                    Dim theDef As TraceNodeDefn
                     ' The node's Tag must hold a TraceNodeDefn; CType throws on any other type.
                     theDef = CType(PlanTreeView.Nodes(i).Tag, TraceNodeDefn)
                     Dim ArrayRef As Integer = CInt(theDef.firstRow)

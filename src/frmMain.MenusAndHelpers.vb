@@ -15,16 +15,13 @@ Partial Public Class frmMain
 
     Private Sub MenuOpen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuOpen.Click
 
-        Dim fileName As String = ""
-
         'filters for openfiledialog
         OpenFileDialog1.Filter = "Peoplesoft Trace Files (*.tracesql;*.trc)|*.tracesql;*.trc" & _
          "|All files (*.*)|*.*"
 
         ' If the dialog is cancelled, the trace that is already loaded stays as it is.
         If (OpenFileDialog1.ShowDialog(Me) = Windows.Forms.DialogResult.OK) Then
-            fileName = OpenFileDialog1.FileName
-            LoadTraceFile(fileName)
+            LoadTraceFile(OpenFileDialog1.FileName)
         End If
 
     End Sub 'MenuOpen_Click
@@ -60,7 +57,7 @@ Partial Public Class frmMain
         Dim iCol As Integer
         Dim strRow As String
         Dim sb As StringBuilder
-        Dim lvw As ListView = New ListView
+        Dim lvw As ListView
 
         lvw = GetSelectedList()
         If lvw Is Nothing Then Exit Sub
@@ -178,15 +175,12 @@ Partial Public Class frmMain
 
     Private Sub OpenToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OpenToolStripButton.Click
 
-        Dim fileName As String = ""
-
         'filters for openfiledialog
         OpenFileDialog1.Filter = "Peoplesoft Trace Files (*.tracesql;*.trc)|*.tracesql;*.trc" & _
          "|All files (*.*)|*.*"
 
         If (OpenFileDialog1.ShowDialog(Me) = Windows.Forms.DialogResult.OK) Then
-            fileName = Me.OpenFileDialog1.FileName
-            LoadTraceFile(fileName)
+            LoadTraceFile(Me.OpenFileDialog1.FileName)
         End If
 
 
@@ -327,7 +321,7 @@ Partial Public Class frmMain
             iLastCol = lvw.Columns.Count - 1
             'Find longest cell content for each column
             For iColumnCount As Integer = 0 To lvw.Columns.Count - 1
-                arrExportColumnWidths.Add(lvw.Columns(iColumnCount).Text.ToString.TrimEnd.Length)
+                arrExportColumnWidths.Add(lvw.Columns(iColumnCount).Text.TrimEnd.Length)
             Next
             For iRowCount As Integer = 0 To (lvw.SelectedItems.Count - 1)
                 For iColumnCount As Integer = 0 To lvw.Columns.Count - 1
@@ -550,7 +544,7 @@ Partial Public Class frmMain
         startInfo.UseShellExecute = bUseShell
         startInfo.CreateNoWindow = bNoWindow
 
-        Dim startedProcess As New Process
+        Dim startedProcess As Process
 
         Try
             'Start the process

@@ -131,8 +131,7 @@ Partial Public Class frmMain
                         iEndPos += 1
                     End If
                 End While
-                Dim jjj As Integer = iEndPos + 6
-                For iEndPos = jjj To (strReadLine1.Length - 1)
+                For iEndPos = iEndPos + 6 To (strReadLine1.Length - 1)
                     strValue = strReadLine1.Substring(iEndPos, 1)
                     If strValue = " " Then
                         Exit For
@@ -405,14 +404,12 @@ Partial Public Class frmMain
                     Dim strValue As String
 
                     While iEndPos < strReadLine.Length
-                        Dim strc As Char = strReadLine(iEndPos)
-                        strBindName = strc.ToString
+                        strBindName = strReadLine(iEndPos).ToString
                         If strBindName = " " Then Exit While
                         strVarName = strVarName & strBindName
                         iEndPos += 1
                     End While
-                    Dim jjj As Integer = iEndPos + 6
-                    For iEndPos = jjj To (strReadLine.Length - 1)
+                    For iEndPos = iEndPos + 6 To (strReadLine.Length - 1)
                         strValue = strReadLine.Substring(iEndPos, 1)
                         If strValue = " " Then
                             Exit For
@@ -456,11 +453,9 @@ Partial Public Class frmMain
             If Not strCurrLine.Chars(numEndPos).ToString() = " " Then Exit While
             numEndPos = numEndPos + 1
         End While
-        Dim strc As Char
         Dim strTmpChar As String
         While numEndPos < num
-            strc = strCurrLine.Chars(numEndPos)
-            strTmpChar = strc.ToString
+            strTmpChar = strCurrLine.Chars(numEndPos).ToString
             If strTmpChar = " " Then
                 Return strReturn
             End If
@@ -475,7 +470,7 @@ Partial Public Class frmMain
 
         Try
             Me.Cursor = Cursors.WaitCursor
-            Dim nodeTraceDetail As New TraceNodeDefn
+            Dim nodeTraceDetail As TraceNodeDefn
             Dim iTabPos As Integer
 
             nodeTraceDetail = CType(PlanTreeView.SelectedNode.Tag, TraceNodeDefn)
@@ -634,7 +629,7 @@ Partial Public Class frmMain
             Dim objSelect As SQLDefn
             For i As Integer = 0 To arrSelect.Count - 1
                 objSelect = CType(arrSelect(i), SQLDefn)
-                lTotalCalls += CType(arrSelect(i), SQLDefn).nbrOfCalls
+                lTotalCalls += objSelect.nbrOfCalls
                 iNbrOfElements += 1
                 fSelDuration = objSelect.durationExec + objSelect.durationFetch
                 fOperDuration += fSelDuration
@@ -670,7 +665,7 @@ Partial Public Class frmMain
             Dim objInsert As SQLDefn
             For i As Integer = 0 To arrList.Count - 1
                 objInsert = CType(arrList(i), SQLDefn)
-                lTotalCalls += CType(arrList(i), SQLDefn).nbrOfCalls
+                lTotalCalls += objInsert.nbrOfCalls
                 iNbrOfElements += 1
                 fNodeDuration = objInsert.durationExec + objInsert.durationFetch
                 fOperDuration += fNodeDuration
@@ -772,14 +767,11 @@ Partial Public Class frmMain
     ''' rows.
     ''' </summary>
     Private Sub AddToAllSQL(ByVal strSQL As String, ByVal fDuration As Single, ByVal iFetches As Integer, ByVal iLineNbr As Integer)
-        Dim strWorkSQL As String
         Dim listItem As New ListViewItem(iLineNbr.ToString)
-
-        strWorkSQL = getMD5Hash(strSQL)
 
         listItem.SubItems.Add(FloatToString(fDuration))
         listItem.SubItems.Add(iFetches.ToString)
-        listItem.SubItems.Add(strWorkSQL)
+        listItem.SubItems.Add(getMD5Hash(strSQL))
         listItem.SubItems.Add(strSQL)
         ListViewSQLAll.Items.Add(listItem)
     End Sub

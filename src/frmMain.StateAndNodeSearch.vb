@@ -66,7 +66,7 @@ Partial Public Class frmMain
 
 
         If (InStr(n.Text, PeopleCode) <> 0 AndAlso InStr(n.Text, PCFunction) <> 0) Then
-            Dim thisInTag As TraceNodeDefn = New TraceNodeDefn
+            Dim thisInTag As TraceNodeDefn
             thisInTag = CType(n.Tag, TraceNodeDefn)
 
             myTrueLinenum = thisInTag.firstRow

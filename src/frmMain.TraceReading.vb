@@ -240,13 +240,8 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub ReadFile(ByVal strFilename As String)
 
-        Dim fi As System.IO.FileInfo
-        Dim lngFileSize As Long
-
-        fi = New IO.FileInfo(strFilename)
-        lngFileSize = fi.Length
-        filesize = lngFileSize
-        ToolStripProgressBar2.Maximum = lngFileSize + 1
+        filesize = New IO.FileInfo(strFilename).Length
+        ToolStripProgressBar2.Maximum = filesize + 1
         ToolStripProgressBar2.Minimum = 0
         ToolStripProgressBar2.Value = 0
         starttime = DateTime.Now.Ticks / TimeSpan.TicksPerSecond
@@ -267,7 +262,7 @@ Partial Public Class frmMain
             Exit Sub
         End Try
 
-        Dim strErrorText, BlankLine As String
+        Dim strErrorText As String
         ' Suppress tree repainting while nodes are added; EndUpdate below redraws once.
         PlanTreeView.BeginUpdate()
 
@@ -286,8 +281,7 @@ Partial Public Class frmMain
                 If strLastLine <> "" Then
                     strCurrLine = strLastLine
                 Else
-                    BlankLine = ReadLine()
-                    strCurrLine = BlankLine
+                    strCurrLine = ReadLine()
                     ' Let pending UI messages run between lines so the progress bar repaints and
                     ' bCancel can change during the load.
                     Application.DoEvents()
@@ -336,13 +330,12 @@ Partial Public Class frmMain
         Dim CurrFunction As FunctionDefn
         Dim retVal As Single = 0
         Dim intLoc As Integer = 0  ' used to hold location of get duration call result
-        Dim PCtemp, tagName As String
+        Dim tagName As String
         Dim bExternalCall, ActualTraceStart, EndOfFunction As Boolean
 
 
         strFunctionName = ""
         strPeopleCodeName = ""
-        PCtemp = ""
         tagName = ""
         bExternalCall = False
         ActualTraceStart = False
@@ -414,8 +407,7 @@ Partial Public Class frmMain
 
             If srReadLine.Peek > -1 Then
                 LineCounter += 1  ' Increment Line Counter
-                PCtemp = ReadLine()
-                strCurrLine = PCtemp
+                strCurrLine = ReadLine()
 
                 '  Get the Function Type and name
                 begPos = strCurrLine.IndexOf(": method")
@@ -444,7 +436,7 @@ Partial Public Class frmMain
                             Else
                                 ' Hand the read-ahead line back to ReadFile through strLastLine so
                                 ' the next pass processes it instead of dropping it.
-                                strLastLine = PCtemp
+                                strLastLine = strCurrLine
                             End If
                         End If
                     End If

@@ -99,7 +99,7 @@ Partial Public Class frmMain
 
         ' Rounds to three decimals and pads to exactly three. Examples: 1.5 gives "1.500", 2 gives
         ' "2.000" and 0.12345 gives "0.123".
-        strValue = CSng(Math.Round(CDbl(fValue), 3)).ToString
+        strValue = CSng(Math.Round(fValue, 3)).ToString
         iDecPt = strValue.IndexOf(".")
         If iDecPt = -1 Then
             Return strValue & ".000"
